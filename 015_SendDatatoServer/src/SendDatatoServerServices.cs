@@ -126,6 +126,7 @@ namespace SendDatatoServer
                     var resStream = response.GetResponseStream();
                     var streamReader = new StreamReader(resStream);
                     string dataInfo = streamReader.ReadToEnd();
+                response.Close();
 
                     if (response.StatusCode == HttpStatusCode.OK)
                     {
@@ -169,6 +170,7 @@ namespace SendDatatoServer
                 var resStream = response.GetResponseStream();
                 var streamReader = new StreamReader(resStream);
                 string dataInfo = streamReader.ReadToEnd();
+                response.Close();
                 return dataInfo;
             }
             catch (Exception ex)

@@ -22,5 +22,6 @@ namespace BusinessManagerDatabase.Enum
         PNET, //0
         IAG, //1
         ARNIE, //2
+        ORM, //3
     }
 }

@@ -1,0 +1,2 @@
+-- EQ.mdb: quotes.
+CREATE TABLE QuoteHeader (DateEntry DATETIME);

@@ -1,0 +1,9 @@
+-- MelneroUser.mdb: the communication partners and their settings.
+CREATE TABLE CommsPartners (
+  Partner TEXT COLLATE NOCASE, Enabled BIT, Identifier TEXT COLLATE NOCASE, Name TEXT COLLATE NOCASE,
+  CompanyCode TEXT COLLATE NOCASE, Address TEXT COLLATE NOCASE, Directory TEXT COLLATE NOCASE,
+  Username TEXT COLLATE NOCASE, Password TEXT COLLATE NOCASE, Proxy TEXT COLLATE NOCASE, ProxyPort INT,
+  ProxyUsername TEXT COLLATE NOCASE, ProxyPassword TEXT COLLATE NOCASE, LogFile TEXT COLLATE NOCASE, Debug INT,
+  Miscellaneous1 TEXT COLLATE NOCASE, Miscellaneous2 TEXT COLLATE NOCASE, Miscellaneous3 TEXT COLLATE NOCASE,
+  Miscellaneous4 TEXT COLLATE NOCASE, Miscellaneous5 TEXT COLLATE NOCASE);
+CREATE TABLE CommsProtocols (Partner TEXT COLLATE NOCASE, Protocol TEXT COLLATE NOCASE);

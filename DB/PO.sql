@@ -1,0 +1,2 @@
+-- PO.mdb: purchase orders.
+CREATE TABLE Orders (DateOrdered DATETIME);

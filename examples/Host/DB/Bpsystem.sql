@@ -1,0 +1,1 @@
+INSERT INTO CompanyOpts (CompId, CompName) VALUES ('ACME', 'Acme Smash Repairs');

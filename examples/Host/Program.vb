@@ -1,0 +1,51 @@
+' The host example: does with a plug-in what the outside desktop host does. It loads the plug-in
+' assemblies beside it, creates one plug-in by its ProgId, calls the named methods on that object in
+' order with the given arguments and prints each result.
+' Usage: mono Host.exe ProgId Method [argument ...] [+ Method [argument ...]] ...
+Imports System.IO
+Imports System.Reflection
+
+Module Program
+    Function Main(args As String()) As Integer
+        If args.Length < 2 Then
+            Console.WriteLine("Usage: Host.exe ProgId Method [argument ...] [+ Method [argument ...]] ...")
+            Return 2
+        End If
+        For Each file In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll")
+            Assembly.LoadFrom(file)
+        Next
+        Dim plugin = CreateObject(args(0))
+        Dim failed = 0
+        Dim calls As New List(Of List(Of String)) From {New List(Of String)}
+        For Each arg In args.Skip(1)
+            If arg = "+" Then calls.Add(New List(Of String)) Else calls.Last().Add(arg)
+        Next
+        For Each c In calls
+            Console.WriteLine(String.Join(" ", c) & ":")
+            Try
+                Print(CallByName(plugin, c(0), CallType.Method, c.Skip(1).Cast(Of Object).ToArray()), "  ")
+            Catch ex As Exception
+                Console.WriteLine("  error: " & If(ex.InnerException, ex).Message)
+                failed = 1
+            End Try
+        Next
+        Return failed
+    End Function
+
+    ' Plain values as they are, an array's items one by one, another object's public properties.
+    Sub Print(value As Object, indent As String)
+        If value Is Nothing Then
+            Console.WriteLine(indent & "(Nothing)")
+        ElseIf TypeOf value Is String OrElse value.GetType().IsPrimitive OrElse TypeOf value Is Date OrElse TypeOf value Is Decimal Then
+            Console.WriteLine(indent & value.ToString())
+        ElseIf TypeOf value Is IEnumerable Then
+            For Each item In CType(value, IEnumerable)
+                Print(item, indent & "- ")
+            Next
+        Else
+            For Each p In value.GetType().GetProperties()
+                Console.WriteLine(indent & p.Name & " = " & Convert.ToString(p.GetValue(value, Nothing)))
+            Next
+        End If
+    End Sub
+End Module
