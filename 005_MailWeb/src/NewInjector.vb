@@ -176,7 +176,7 @@ Friend Class NewInjector
             End If
         End If
         Dim w As New StreamWriter(_newStream)
-        _newStream.Position = 0
+        _newStream.SetLength(0)
         xdoc.Save(w)
         w.Flush()
     End Sub

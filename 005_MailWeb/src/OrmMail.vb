@@ -36,9 +36,9 @@ Public Class OrmMail
     ''' </summary>
     Private Shared Function isAcknowledged(ByVal service As MailWeb.ORM.OrmService) As String
         Dim res As String = ""
-        Dim tr As MailWeb.ORM.TransactionReport = service.getAcknowledgement()
+        Dim tr As TransactionReport = service.getAcknowledgement()
         If tr.transactionStatus = 0 Then
-            Dim tr2 As MailWeb.ORM.TransactionReport = service.ackAcknowledgement(tr.uniqueIdentifier)
+            Dim tr2 As TransactionReport = service.ackAcknowledgement(tr.uniqueIdentifier)
             res = tr2.uniqueIdentifier
         Else
             res = tr.transactionStatus

@@ -88,7 +88,7 @@ Public Class PNetMail
     Private Function readImages(ByVal imgList As XmlDocument, ByVal number As String, ByVal versionString As String) As xmlImage()
         Dim prefix As String = ""
         Dim rootNode As XmlNode = Common.GetNode(imgList, "quoteRequestImageId")
-        If (rootNode IsNot Nothing) Then
+        If (rootNode IsNot Nothing AndAlso rootNode.Prefix <> "") Then
             prefix = rootNode.Prefix & ":"
         End If
         Dim nodes As XmlNodeList = imgList.GetElementsByTagName(prefix & "quoteRequestImageId")
@@ -234,7 +234,7 @@ Public Class PNetMail
             ' The fault is saved only when Common.InXml has content. It goes to the parent of
             ' _path with the image identifiers attached. The exception is rethrown either way.
             If Not String.IsNullOrEmpty(Common.InXml) Then
-                Dim xml As New Text.StringBuilder()
+                Dim xml As New System.Text.StringBuilder()
                 xml.AppendFormat("<{0}>{1}</{0}>", "quoteRequestNumber", img.Number)
                 xml.AppendFormat("<{0}>{1}</{0}>", "quoteRequestVersion", img.Version)
                 xml.AppendFormat("<{0}>{1}</{0}>", "quoteRequestImageId", img.ImageId)

@@ -5,6 +5,7 @@ namespace MailWebBM
 	using MailWeb.PNET;
 	internal partial class LocalEVBERA : LocalBase
 	{
+		internal LocalEVBERA() : base( ServiceType.EVBERA, new MyPolicy().RemoteCertificateValidationCallback ) { }
 		protected override int customGetMails()
 		{
 			PNetMail[] messages = PNetMail.GetMailList( ( Credential )credentials, inboxPath );

@@ -5,6 +5,7 @@ namespace MailWebBM
 	using MailWeb;
 	internal partial class LocalSYNOTIA : LocalBase
 	{
+		internal LocalSYNOTIA() : base( ServiceType.SYNOTIA, new MyPolicy().RemoteCertificateValidationCallback ) { }
 		protected override int customGetMails()
 		{
 			// The cast relies on getCredentials below always producing a NetworkCredential.

@@ -26,7 +26,7 @@ namespace Portals
             }
         }
 
-        // The first segment of the path names the service: /usage/...
+        // The first segment of the path names the service: /usage/..., /pnet/..., /orm/...
         static void Handle(HttpListenerContext context, string dataFolder)
         {
             var segments = context.Request.Url.Segments;
@@ -38,6 +38,8 @@ namespace Portals
                 switch (service)
                 {
                     case "usage": Usage.Handle(context, folder); break;
+                    case "pnet": Pnet.Handle(context, folder); break;
+                    case "orm": Orm.Handle(context, folder); break;
                     default: Reply(context, 404, "no such service"); break;
                 }
             }

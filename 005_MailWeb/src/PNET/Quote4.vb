@@ -171,7 +171,7 @@ Namespace PNET
         ''' The action string is sent as the SOAPAction header. The two element names fix the XML
         ''' names of the request and reply bodies, so they must agree with the service description.
         ''' </summary>
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getMails", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getMails", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getMails(<System.Xml.Serialization.XmlElementAttribute("getMails", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getMails1 As getMails) As <System.Xml.Serialization.XmlElementAttribute("getMailsResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getMailsResponse
             ' The string given to Invoke must equal this method's name, because the base class
             ' finds the method's SOAP attributes by that name. Renaming one without the other
@@ -239,7 +239,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/deleteMail", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/deleteMail", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function deleteMail(<System.Xml.Serialization.XmlElementAttribute("deleteMail", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal deleteMail1 As deleteMail) As <System.Xml.Serialization.XmlElementAttribute("deleteMailResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> deleteMailResponse
             ' Same pattern as getMails. The Invoke name, the action header and both element names
             ' must stay in step with each other and with the service.
@@ -282,7 +282,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuoteRequest", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuoteRequest", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getQuoteRequest(<System.Xml.Serialization.XmlElementAttribute("getQuoteRequest", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getQuoteRequest1 As getQuoteRequest) As <System.Xml.Serialization.XmlElementAttribute("getQuoteRequestResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getQuoteRequestResponse
             ' Same pattern as getMails. Renaming the method without changing the Invoke string
             ' breaks the call at run time.
@@ -317,7 +317,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getPhoto(<System.Xml.Serialization.XmlElementAttribute("getPhoto", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getPhoto1 As getPhoto) As <System.Xml.Serialization.XmlElementAttribute("getPhotoResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getPhotoResponse
             ' Same pattern as getMails. The photo travels inside the reply body, so the whole
             ' reply is read before this returns.
@@ -352,7 +352,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/submitQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/submitQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function submitQuote(<System.Xml.Serialization.XmlElementAttribute("submitQuote", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal submitQuote1 As submitQuote) As <System.Xml.Serialization.XmlElementAttribute("submitQuoteResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> submitQuoteResponse
             ' Same pattern as getMails. The whole submitQuote object is serialized as the request
             ' body.
@@ -390,7 +390,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/submitPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/submitPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function submitPhoto(<System.Xml.Serialization.XmlElementAttribute("submitPhoto", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal submitPhoto1 As submitPhoto) As <System.Xml.Serialization.XmlElementAttribute("submitPhotoResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> submitPhotoResponse
             ' Same pattern as getMails. The whole submitPhoto object, photo data included, is
             ' serialized into the request body before it is sent.
@@ -428,7 +428,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getQuote(<System.Xml.Serialization.XmlElementAttribute("getQuote", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getQuote1 As getQuote) As <System.Xml.Serialization.XmlElementAttribute("getQuoteResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getQuoteResponse
             ' Same pattern as getMails. A fault surfaces here as a SoapException.
             Dim results() As Object = Me.Invoke("getQuote", New Object() {getQuote1})
@@ -462,7 +462,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuoteDeletion", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQuoteDeletion", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getQuoteDeletion(<System.Xml.Serialization.XmlElementAttribute("getQuoteDeletion", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getQuoteDeletion1 As getQuoteDeletion) As <System.Xml.Serialization.XmlElementAttribute("getQuoteDeletionResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getQuoteDeletionResponse
             ' Same pattern as getMails. The Invoke name must match this method's name.
             Dim results() As Object = Me.Invoke("getQuoteDeletion", New Object() {getQuoteDeletion1})
@@ -496,7 +496,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getReqForRevQte", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getReqForRevQte", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getReqForRevQte(<System.Xml.Serialization.XmlElementAttribute("getReqForRevQte", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getReqForRevQte1 As getReqForRevQte) As <System.Xml.Serialization.XmlElementAttribute("getReqForRevQteResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getReqForRevQteResponse
             ' Same pattern as getMails. The odd operation name is part of the service contract and
             ' is used as it stands.
@@ -531,7 +531,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQRCancellation", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getQRCancellation", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getQRCancellation(<System.Xml.Serialization.XmlElementAttribute("getQRCancellation", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getQRCancellation1 As getQRCancellation) As <System.Xml.Serialization.XmlElementAttribute("getQRCancellationResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getQRCancellationResponse
             ' Same pattern as getMails. The operation name is part of the service contract.
             Dim results() As Object = Me.Invoke("getQRCancellation", New Object() {getQRCancellation1})
@@ -565,7 +565,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAdjustedQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAdjustedQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getAdjustedQuote(<System.Xml.Serialization.XmlElementAttribute("getAdjustedQuote", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getAdjustedQuote1 As getAdjustedQuote) As <System.Xml.Serialization.XmlElementAttribute("getAdjustedQuoteResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getAdjustedQuoteResponse
             ' Same pattern as getMails. A fault surfaces here as a SoapException.
             Dim results() As Object = Me.Invoke("getAdjustedQuote", New Object() {getAdjustedQuote1})
@@ -599,7 +599,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAuthorisedQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAuthorisedQuote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getAuthorisedQuote(<System.Xml.Serialization.XmlElementAttribute("getAuthorisedQuote", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getAuthorisedQuote1 As getAuthorisedQuote) As <System.Xml.Serialization.XmlElementAttribute("getAuthorisedQuoteResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getAuthorisedQuoteResponse
             ' Same pattern as getMails. The Invoke name must match this method's name.
             Dim results() As Object = Me.Invoke("getAuthorisedQuote", New Object() {getAuthorisedQuote1})
@@ -633,7 +633,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAssmntResult", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getAssmntResult", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getAssmntResult(<System.Xml.Serialization.XmlElementAttribute("getAssmntResult", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getAssmntResult1 As getAssmntResult) As <System.Xml.Serialization.XmlElementAttribute("getAssmntResultResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getAssmntResultResponse
             ' Same pattern as getMails. The operation name is part of the service contract and is
             ' used as it stands.
@@ -668,7 +668,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getBackoutAssmnt", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getBackoutAssmnt", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getBackoutAssmnt(<System.Xml.Serialization.XmlElementAttribute("getBackoutAssmnt", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getBackoutAssmnt1 As getBackoutAssmnt) As <System.Xml.Serialization.XmlElementAttribute("getBackoutAssmntResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getBackoutAssmntResponse
             ' Same pattern as getMails. The operation name is part of the service contract.
             Dim results() As Object = Me.Invoke("getBackoutAssmnt", New Object() {getBackoutAssmnt1})
@@ -702,7 +702,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getBackoutCancelledQR", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/getBackoutCancelledQR", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getBackoutCancelledQR(<System.Xml.Serialization.XmlElementAttribute("getBackoutCancelledQR", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal getBackoutCancelledQR1 As getBackoutCancelledQR) As <System.Xml.Serialization.XmlElementAttribute("getBackoutCancelledQRResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> getBackoutCancelledQRResponse
             ' Same pattern as getMails. The Invoke name must match this method's name.
             Dim results() As Object = Me.Invoke("getBackoutCancelledQR", New Object() {getBackoutCancelledQR1})
@@ -736,7 +736,7 @@ Namespace PNET
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/updateRepairStatus", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4.webservice.pnet.solvatra.com.au/updateRepairStatus", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function updateRepairStatus(<System.Xml.Serialization.XmlElementAttribute("updateRepairStatus", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> ByVal updateRepairStatus1 As updateRepairStatus) As <System.Xml.Serialization.XmlElementAttribute("updateRepairStatusResponse", [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")> updateRepairStatusResponse
             ' Same pattern as getMails. The whole updateRepairStatus object is serialized as the
             ' request body.

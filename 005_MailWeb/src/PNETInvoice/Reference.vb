@@ -438,4 +438,6 @@ Namespace PNETInvoice
             End Get
         End Property
     End Class
+
+    Public Delegate Sub submitTaxInvoiceCompletedEventHandler(ByVal sender As Object, ByVal e As submitTaxInvoiceCompletedEventArgs)
 End Namespace

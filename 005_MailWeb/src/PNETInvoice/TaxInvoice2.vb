@@ -73,7 +73,7 @@ Namespace PNETInvoice
         ''' Bare literal style sends the argument as the SubmitTaxInvoice element itself, with no
         ''' wrapping element.
         ''' </summary>
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://taxinvoice2.webservice.pnet.suncorp.com.au/submitTaxInvoice", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://taxinvoice2.webservice.pnet.suncorp.com.au/submitTaxInvoice", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function submitTaxInvoice(<System.Xml.Serialization.XmlElementAttribute("SubmitTaxInvoice", [Namespace]:="http://taxinvoice2.webservice.pnet.suncorp.com.au")> ByVal SubmitTaxInvoice1 As SubmitTaxInvoice) As <System.Xml.Serialization.XmlElementAttribute("SubmitTaxInvoiceResponse", [Namespace]:="http://taxinvoice2.webservice.pnet.suncorp.com.au")> SubmitTaxInvoiceResponse
             Dim results() As Object = Me.Invoke("submitTaxInvoice", New Object() {SubmitTaxInvoice1})
             Return CType(results(0),SubmitTaxInvoiceResponse)
