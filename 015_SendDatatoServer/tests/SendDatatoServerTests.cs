@@ -1,8 +1,8 @@
 using System;
-using System.Diagnostics;
 using System.IO;
 using System.Net;
 using System.Net.Sockets;
+using Backend.Tests;
 using BusinessManagerDatabase.Tests;
 using Xunit;
 
@@ -10,16 +10,14 @@ namespace SendDatatoServer.Tests
 {
     public class SendDatatoServerTests : IDisposable
     {
-        readonly string data = Path.Combine(Path.GetTempPath(), "usage-" + Guid.NewGuid().ToString("N"));
-        readonly int port = FreePort();
-        readonly Process server;
+        readonly Portal portal = new Portal();
+        readonly string usage;
+        int port => portal.Port;
 
         public SendDatatoServerTests()
         {
-            server = Process.Start(new ProcessStartInfo("mono", $"Portals.exe {port} {data}") { WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, UseShellExecute = false, RedirectStandardOutput = true });
-            server.StandardOutput.ReadLine();
-            Directory.CreateDirectory(Path.Combine(data, "usage"));
-            File.WriteAllText(Path.Combine(data, "usage", "keys.txt"), "key-1\n");
+            usage = Path.GetDirectoryName(portal.File("usage", "keys.txt"));
+            File.WriteAllText(Path.Combine(usage, "keys.txt"), "key-1\n");
             var now = DateTime.Now;
             Databases.Make("Bpsystem", "INSERT INTO CompanyOpts (CompId, CompName) VALUES ('ACME', 'Acme Repairs');");
             Databases.Make("EQ", $"INSERT INTO QuoteHeader VALUES ('{now:yyyy-MM}-01 00:00:00'), ('{now.AddMonths(-1):yyyy-MM}-20 00:00:00');");
@@ -27,11 +25,7 @@ namespace SendDatatoServer.Tests
             Settings("key-1", port);
         }
 
-        public void Dispose()
-        {
-            server.Kill();
-            Directory.Delete(data, true);
-        }
+        public void Dispose() => portal.Dispose();
 
         static int FreePort()
         {
@@ -60,7 +54,7 @@ namespace SendDatatoServer.Tests
             Assert.Equal(("Acme Repairs", 1, 2, false, false, true, true), (panel.CompanyName, panel.QuoteCount, panel.PoCount, panel.Audatex, panel.Pnet, panel.Orm, panel.Readonly));
             Assert.Equal(new DateTime(2027, 3, 5), panel.ExpiryDate);
             Assert.Equal("BusinessManager/7.1", panel.UserAgent);
-            var posted = File.ReadAllText(Path.Combine(data, "usage", "panel-1.json"));
+            var posted = File.ReadAllText(Path.Combine(usage, "panel-1.json"));
             Assert.Contains("\"CompanyName\":\"Acme Repairs\",\"Year\":" + DateTime.Now.Year, posted);
             Assert.Equal(("1", "2", "True"), (Row("Miscellaneous1"), Row("Miscellaneous2"), Row("Miscellaneous4")));
             Assert.EndsWith("  - Data Send", Row("LogFile"));
@@ -82,7 +76,7 @@ namespace SendDatatoServer.Tests
             Settings("key-1", FreePort());
             Assert.Null(new SendDatatoServerServices().sendData("7.1", false, ""));
 
-            Assert.Empty(Directory.GetFiles(Path.Combine(data, "usage"), "panel-*"));
+            Assert.Empty(Directory.GetFiles(usage, "panel-*"));
             Assert.Equal("", Row("LogFile"));
         }
 
@@ -90,7 +84,7 @@ namespace SendDatatoServer.Tests
         public void AnExpiryNotInDayMonthYearFormAbandonsTheSend()
         {
             Assert.Null(new SendDatatoServerServices().sendData("7.1", false, "2027-03-05"));
-            Assert.Empty(Directory.GetFiles(Path.Combine(data, "usage"), "panel-*"));
+            Assert.Empty(Directory.GetFiles(usage, "panel-*"));
         }
     }
 }

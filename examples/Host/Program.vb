@@ -25,7 +25,7 @@ Module Program
             Try
                 Print(CallByName(plugin, c(0), CallType.Method, c.Skip(1).Cast(Of Object).ToArray()), "  ")
             Catch ex As Exception
-                Console.WriteLine("  error: " & If(ex.InnerException, ex).Message)
+                Console.WriteLine("  error: " & If(TypeOf ex Is TargetInvocationException, ex.InnerException, ex).Message)
                 failed = 1
             End Try
         Next
