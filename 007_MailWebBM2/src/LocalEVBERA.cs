@@ -1,10 +1,12 @@
 namespace MailWebBM2;
 using System;
 using MailWeb2;
-using MailWeb2.PNET;
+using MailWeb.PNET;
 
 internal partial class LocalEVBERA : LocalBase
 {
+    internal LocalEVBERA() : base(ServiceType.EVBERA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
     protected override int customGetMails()
     {
         var mlist = PNetMail.GetMailList((Credential)this.credentials, inboxPath);

@@ -5,6 +5,8 @@ using MailWeb2;
 
 internal partial class LocalSYNOTIA : LocalBase
 {
+    internal LocalSYNOTIA() : base(ServiceType.SYNOTIA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
     protected override int customGetMails()
     {
         // The credentials must be the NetworkCredential built by getCredentials below. The count

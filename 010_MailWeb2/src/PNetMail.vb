@@ -92,7 +92,7 @@ Public Class PNetMail
     ' name. This assumes every image id uses the same prefix.
     Dim imgN As XmlNode = Common.GetNode(imgList, "quoteRequestImageId")
     Dim prefix As String = ""
-    If Not imgN Is Nothing Then prefix = imgN.Prefix & ":"
+    If Not imgN Is Nothing AndAlso imgN.Prefix <> "" Then prefix = imgN.Prefix & ":"
     Dim images As XmlNodeList = imgList.GetElementsByTagName(prefix & "quoteRequestImageId")
     Dim aImages As xmlImage() = CType(Array.CreateInstance(GetType(xmlImage), images.Count), xmlImage())
     If aImages.Length > 0 Then
@@ -182,7 +182,7 @@ Public Class PNetMail
   End Function
   Private Sub loadImage(ByVal img As PNetMail.xmlImage)
 
-    Dim p1 As New MailWeb2.PNET.getPhoto
+    Dim p1 As New PNET.getPhoto
     With p1
       .credential = _cred
       .quoteRequestNumber = img.Number
