@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Text.RegularExpressions;
 using Xunit;
 
 namespace Backend.Tests
@@ -14,6 +15,8 @@ namespace Backend.Tests
         protected abstract string Synotia { get; }
         protected abstract string[] QuotePhoto { get; }
         protected abstract string[] SynotiaImage { get; }
+        // The pattern of the Inbox file name of a mail.
+        protected virtual string MailFile(string id, string number, string type) => id + "_quote" + number + "_" + type + @"\.xml";
 
         const string Credential = "<credential><userId>user</userId><password>pw</password></credential>";
         // A one-pixel JPEG.
@@ -40,11 +43,14 @@ namespace Backend.Tests
 
             Assert.Equal("SetCredentials user pw:\n  (Nothing)\nGetMails:\n  2\nGetConnection user pw:\n  user\n", output);
             var inbox = host.File("EQComms", "EVBERA", "Inbox", "");
-            Assert.Contains("<quoteRequestNumber>55</quoteRequestNumber>", File.ReadAllText(Path.Combine(inbox, "M1_quote55_QREQ.xml")));
-            Assert.True(File.Exists(Path.Combine(inbox, "M2_quote77_QTDL.xml")));
+            Assert.Contains("<quoteRequestNumber>55</quoteRequestNumber>", File.ReadAllText(Saved(inbox, MailFile("M1", "55", "QREQ"))));
+            Saved(inbox, MailFile("M2", "77", "QTDL"));
             Assert.Equal(new byte[] { 0xFF, 0xD8 }, File.ReadAllBytes(Path.Combine(inbox, "55_1_7.jpg")).Take(2));
             Assert.Empty(Directory.GetFiles(Path.Combine(portal.Data, "pnet", "mail")));
         }
+
+        static string Saved(string folder, string pattern) =>
+            Assert.Single(Directory.GetFiles(folder), f => Regex.IsMatch(Path.GetFileName(f), "^" + pattern + "$"));
 
         [Fact]
         public void EvberaSendMailSubmitsQuoteWithPhotosRepairStatusAndTaxInvoice()

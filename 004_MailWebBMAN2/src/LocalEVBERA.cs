@@ -7,6 +7,8 @@ namespace MailWebBMAN2
     
     internal partial class LocalEVBERA : LocalBase
     {
+        internal LocalEVBERA() : base(ServiceType.EVBERA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
         /// <summary>
         /// Downloads each message and then deletes it from the server, so a failed download keeps
         /// the message for the next run.

@@ -6,6 +6,8 @@ namespace MailWebBMAN2
     
     internal partial class LocalSYNOTIA : LocalBase
     {
+        internal LocalSYNOTIA() : base(ServiceType.SYNOTIA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
         protected override int customGetMails()
         {
             // Returns the library's count as is; the cast only holds because getCredentials below

@@ -6,6 +6,8 @@ namespace MailWebBMAN
 
     internal partial class LocalEVBERA : LocalBase
     {
+        internal LocalEVBERA() : base(ServiceType.EVBERA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
         /// <summary>
         /// Gets the pnet mails.
         /// </summary>

@@ -7,6 +7,8 @@ namespace MailWebBMAN
 
     internal partial class LocalSYNOTIA : LocalBase
     {
+        internal LocalSYNOTIA() : base(ServiceType.SYNOTIA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
+
         /// <summary>
         /// Orms the get mails.
         /// </summary>

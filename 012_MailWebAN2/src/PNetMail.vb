@@ -93,7 +93,7 @@ Public Class PNetMail
     Private Function readImages(imgList As XmlDocument, number As String, versionString As String) As xmlImage()
         Dim pfix As String = ""
         Dim Node As XmlNode = Common.GetNode(imgList, "quoteRequestImageId")
-        If Node IsNot Nothing Then pfix = Node.Prefix & ":"
+        If Node IsNot Nothing AndAlso Node.Prefix <> "" Then pfix = Node.Prefix & ":"
         Dim imgL As XmlNodeList = imgList.GetElementsByTagName(pfix & "quoteRequestImageId")
         Dim imgs() As xmlImage = Array.CreateInstance(GetType(xmlImage), imgL.Count)
         If imgs.Length > 0 Then

@@ -29,8 +29,10 @@ namespace Portals
             var request = Soap.Request(context);
             var operation = request.LocalName;
             var ns = request.NamespaceURI;
-            // Replies put their content in the namespace that the request's content uses.
-            var childNs = (request.FirstChild as XmlElement)?.NamespaceURI ?? ns;
+            // The content of a reply takes the namespace that the service's schema gives it: Quote4
+            // keeps its messages in the operation's namespace and the mail list in the suncorp one,
+            // Quote4_1 keeps all of them in the suncorp one, and TaxInvoice2's are unqualified.
+            var childNs = ns.Contains("taxinvoice") ? "" : operation == "getMails" || ns.Contains("quote4_1") ? ns.Replace("solvatra", "suncorp") : ns;
             if (string.IsNullOrEmpty(Soap.Text(request, "userId")) || string.IsNullOrEmpty(Soap.Text(request, "password")))
             {
                 Soap.Fault(context, "Invalid credential");

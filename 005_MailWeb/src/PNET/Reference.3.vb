@@ -2,7 +2,10 @@ Imports System.Xml.Serialization
 
 ' The third piece of the Quote4 reference: the enums, the messages that Reference.vb and
 ' Reference.2.vb lack, and the completion delegates and event data of Quote4's ...Async calls.
+' 011 compiles it too (QUOTE4_1), into its own namespace MailWebAN.PNET, for Quote4_1.
+#If Not QUOTE4_1 Then
 Namespace PNET
+#End If
 
     ''' <summary>The mail types that PNetMail reads; XmlSerializer refuses any other value.</summary>
     Public Enum MailType
@@ -440,4 +443,6 @@ Namespace PNET
         End Property
     End Class
 
+#If Not QUOTE4_1 Then
 End Namespace
+#End If

@@ -3,7 +3,7 @@ Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
-Namespace PNET
+Namespace Global.MailWebAN.PNET
     
     ''' <summary>
     ''' SOAP client for the Quote4_1 binding. Each operation comes in four forms: a blocking call, a
@@ -69,7 +69,7 @@ Namespace PNET
             MyBase.New
             ' The endpoint comes from application settings. It is assigned before the credential
             ' choice below, which tests this same value.
-            Me.Url = Global.MailWebAN2.My.MySettings.Default.MailWeb_PNET_Quote4
+            Me.Url = Global.MailWeb.My.MySettings.Default.MailWeb_PNET_Quote4
             ' Only a localhost URL on a port of 1024 or above turns on default credentials here.
             ' The flag stays False so that a later move to a non-local URL can turn them off
             ' again.
@@ -238,11 +238,8 @@ Namespace PNET
         End Sub
         
         '''<remarks/>
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/deleteMail", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/deleteMail", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function deleteMail(<System.Xml.Serialization.XmlElementAttribute("deleteMail", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> ByVal deleteMail1 As deleteMail) As <System.Xml.Serialization.XmlElementAttribute("deleteMailResponse", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> deleteMailResponse
-            ' Unlike most operations here, deleteMail, getPhoto and submitPhoto carry no
-            ' NewInjectorAttribute. Adding or removing that attribute changes which calls it
-            ' applies to.
             Dim results() As Object = Me.Invoke("deleteMail", New Object() {deleteMail1})
             Return CType(results(0),deleteMailResponse)
         End Function
@@ -321,7 +318,7 @@ Namespace PNET
         End Sub
         
         '''<remarks/>
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/getPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/getPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function getPhoto(<System.Xml.Serialization.XmlElementAttribute("getPhoto", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> ByVal getPhoto1 As getPhoto) As <System.Xml.Serialization.XmlElementAttribute("getPhotoResponse", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> getPhotoResponse
             Dim results() As Object = Me.Invoke("getPhoto", New Object() {getPhoto1})
             Return CType(results(0),getPhotoResponse)
@@ -400,7 +397,7 @@ Namespace PNET
         End Sub
         
         '''<remarks/>
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/submitPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://quote4_1.webservice.pnet.solvatra.com.au/submitPhoto", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare), NewInjectorAttribute()>  _
         Public Function submitPhoto(<System.Xml.Serialization.XmlElementAttribute("submitPhoto", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> ByVal submitPhoto1 As submitPhoto) As <System.Xml.Serialization.XmlElementAttribute("submitPhotoResponse", [Namespace]:="http://quote4_1.webservice.pnet.solvatra.com.au")> submitPhotoResponse
             ' A photo is sent in the one request element, so its full size travels in a single
             ' blocking call bounded by Timeout.
