@@ -1245,11 +1245,11 @@ Public Class TelraVel
     End Sub
 
     ''' <summary>
-    ''' Keeps the server's name unless a file of that name already exists in images\&lt;qNo&gt;; in
-    ''' that case the next numbered name from getHighestName is used.
+    ''' Keeps the server's name unless a file of that name already exists in images, where it is
+    ''' written; in that case the next numbered name from getHighestName is used.
     ''' </summary>
     Private Function attachmentFileName(ByVal flName) As String
-        Dim dirName As String = Path.Combine(_imageDir, _qNo.ToString)
+        Dim dirName As String = _imageDir
         Dim di As New IO.DirectoryInfo(dirName)
         Dim oldFiles() As System.IO.FileInfo = di.GetFiles(_qNo.ToString & "_*.jpg")
         Dim nameFiles() As System.IO.FileInfo = di.GetFiles(flName)
@@ -1859,10 +1859,10 @@ Public Class TelraVel
             Dim pItems As List(Of Object)
             Dim items As New List(Of Object)
             items.Add(_requestNumber)
-            items.Add(CShort(_requestVersionNumber))
+            items.Add(If(_valdetiaType > 0, CObj(_requestVersionNumber), CShort(_requestVersionNumber)))
             pItems = items
-            typeList.Add(Audatex.ItemsChoiceType2.quoteRequestNumber)
-            typeList.Add(Audatex.ItemsChoiceType2.quoteRequestVersionNumber)
+            typeList.Add(If(_valdetiaType > 0, Audatex.ItemsChoiceType2.claimNumber, Audatex.ItemsChoiceType2.quoteRequestNumber))
+            typeList.Add(If(_valdetiaType > 0, Audatex.ItemsChoiceType2.displayName, Audatex.ItemsChoiceType2.quoteRequestVersionNumber))
             req.Items = pItems.ToArray
             req.ItemsElementName = typeList.ToArray
             req.unlockQuote = sublets.Rows.Count = (0)

@@ -26,7 +26,7 @@ namespace Portals
             }
         }
 
-        // The first segment of the path names the service: /usage/..., /pnet/..., /orm/...
+        // The first segment of the path names the service: /usage/..., /pnet/..., /orm/..., /audatex/...
         static void Handle(HttpListenerContext context, string dataFolder)
         {
             var segments = context.Request.Url.Segments;
@@ -40,6 +40,7 @@ namespace Portals
                     case "usage": Usage.Handle(context, folder); break;
                     case "pnet": Pnet.Handle(context, folder); break;
                     case "orm": Orm.Handle(context, folder); break;
+                    case "audatex": Audatex.Handle(context, folder); break;
                     default: Reply(context, 404, "no such service"); break;
                 }
             }
