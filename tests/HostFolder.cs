@@ -35,7 +35,7 @@ namespace Backend.Tests
         // What Host.exe prints for: ProgId Method [argument ...] [+ Method ...]
         public string Run(params string[] args)
         {
-            var start = new ProcessStartInfo("mono", "Host.exe " + string.Join(" ", args.Select(a => "\"" + a + "\"")))
+            var start = new ProcessStartInfo("mono", "Host.exe " + string.Join(" ", args.Select(a => "\"" + a.Replace("\"", "\\\"") + "\"")))
             {
                 WorkingDirectory = Folder, UseShellExecute = false, RedirectStandardOutput = true
             };

@@ -6,17 +6,18 @@ Namespace Global.Backend.Tests
     ''' A copy of the host example's folder (Host.exe, the plug-ins, its config and DB, the EQComms
     ''' layout) with its settings pointed at the given stand-in; Run starts Host.exe there.
     ''' </summary>
-    Public NotInheritable Class HostFolder
+    Partial Public NotInheritable Class HostFolder
         Implements IDisposable
 
         Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "host-" & Guid.NewGuid().ToString("N"))
+        Private ReadOnly _root As String
 
         Public Sub New(portal As Portal)
-            Dim root = AppDomain.CurrentDomain.BaseDirectory
-            While Not IO.File.Exists(Path.Combine(root, "Backend.sln"))
-                root = Path.GetDirectoryName(root.TrimEnd("/"c))
+            _root = AppDomain.CurrentDomain.BaseDirectory
+            While Not IO.File.Exists(Path.Combine(_root, "Backend.sln"))
+                _root = Path.GetDirectoryName(_root.TrimEnd("/"c))
             End While
-            Dim built = Path.Combine(root, "examples", "Host", "bin", "Debug", "net48")
+            Dim built = Path.Combine(_root, "examples", "Host", "bin", "Debug", "net48")
             For Each subFolder In Directory.GetDirectories(built, "*", SearchOption.AllDirectories)
                 Directory.CreateDirectory(subFolder.Replace(built, Folder))
             Next
@@ -36,7 +37,7 @@ Namespace Global.Backend.Tests
 
         ''' <summary>What Host.exe prints for: ProgId Method [argument ...] [+ Method ...]</summary>
         Public Function Run(ParamArray args As String()) As String
-            Dim start As New ProcessStartInfo("mono", "Host.exe " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {
+            Dim start As New ProcessStartInfo("mono", "Host.exe " & String.Join(" ", args.Select(Function(a) """" & a.Replace("""", "\""") & """"))) With {
                 .WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
             start.EnvironmentVariables("MONO_IOMAP") = "all"
             Using host = Process.Start(start)

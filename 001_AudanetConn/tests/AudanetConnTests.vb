@@ -1,0 +1,45 @@
+Imports System.IO
+Imports Backend.Tests
+Imports Xunit
+
+''' <summary>
+''' AudanetConn's jobs as the host runs them, through Host.exe, against the Portals stand-in. The
+''' lines it downloads go to text files of SQL for the host, not to auda.mdb.
+''' </summary>
+Public Class AudanetConnTests
+    Inherits AudatexFixture
+
+    Private Function Run(ParamArray calls As String()) As String
+        Return _host.Run({"AudanetConn.AudanetConn"}.Concat(calls).ToArray())
+    End Function
+
+    <Fact>
+    Public Sub DownloadTasksAnswersTheStatusOrTheListOfTasks()
+        Assert.EndsWith("  RFQ Received" & vbLf & "DownloadTasks u p ACME 7  0:" & vbLf & "  DB/ValdeTia/task_7.txt" & vbLf & "ImHere:" & vbLf & "  A" & vbLf,
+                        Run("DownloadTasks", "u", "p", "ACME", "7", "displayName=""ABC1""", "0", "+", "DownloadTasks", "u", "p", "ACME", "7", "", "0", "+", "ImHere"))
+        Assert.StartsWith("T1/:\C1/:\CLM1/:\ABC1/:\", IO.File.ReadAllText(_host.File("DB", "ValdeTia", "task_7.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadQuoteWritesTheLinesAsInsertsForTheHost()
+        Assert.EndsWith("  5__DB/ValdeTia/quote_42.txt" & vbLf, Run("DownloadQuote", "u", "p", "ABC1", "1", "ACME", "42", "7", "False", "False", "0"))
+        Dim inserts = IO.File.ReadAllLines(_host.File("DB", "ValdeTia", "quote_42.txt"))
+        Assert.Equal(5, inserts.Length)
+        Assert.All(inserts, Sub(line) Assert.StartsWith("Insert Into QuoteDetails", line))
+        Assert.Contains("'DISCOUNT'", inserts.Last())
+    End Sub
+
+    <Fact>
+    Public Sub UploadQuoteSendsThePartsAndWritesWhatComesBack()
+        Assert.EndsWith("  DB/ValdeTia/Parts_42.txt" & vbLf, Run("UploadQuote", "u", "p", "ABC1", "1", "ACME", "42", "7", "False", "False"))
+        Assert.Contains("<partNumber>HL-2</partNumber>", Received("ABC1", "submitParts"))
+        Assert.Equal(2, IO.File.ReadAllLines(_host.File("DB", "ValdeTia", "Parts_42.txt")).Length)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadValdeTiaClaimStoresTheHeaderAndAddress()
+        Assert.EndsWith("  Done" & vbLf, Run("DownloadValdeTiaClaim", "u", "p", "ACME", "42", "CLM1", "ABC1"))
+        Assert.Equal("Jane Citizen", CStr(_host.Query("auda", "SELECT CustName FROM QuoteHeader WHERE ClaimId = 'CLM1'").Rows(0)(0)))
+        Assert.Equal("0400000000", CStr(_host.Query("auda", "SELECT MobPhoneNo FROM Address WHERE QuoteNo = 42").Rows(0)(0)))
+    End Sub
+End Class
