@@ -6,7 +6,8 @@ using System.Linq;
 namespace Backend.Tests
 {
     // A copy of the host example's folder (Host.exe, the plug-ins, its config and DB, the EQComms
-    // layout) with its settings pointed at the given stand-in; Run starts Host.exe there.
+    // layout) with its settings pointed at the given stand-in; Run starts Host.exe there, with a
+    // registry of its own.
     public sealed class HostFolder : IDisposable
     {
         public readonly string Folder = Path.Combine(Path.GetTempPath(), "host-" + Guid.NewGuid().ToString("N"));
@@ -40,6 +41,7 @@ namespace Backend.Tests
                 WorkingDirectory = Folder, UseShellExecute = false, RedirectStandardOutput = true
             };
             start.EnvironmentVariables["MONO_IOMAP"] = "all";
+            start.EnvironmentVariables["MONO_REGISTRY_PATH"] = Path.Combine(Folder, "registry");
             using (var host = Process.Start(start))
             {
                 var output = host.StandardOutput.ReadToEnd();

@@ -2,6 +2,7 @@
 ' assemblies beside it, creates one plug-in by its ProgId, calls the named methods on that object in
 ' order with the given arguments and prints each result.
 ' Usage: mono Host.exe ProgId Method [argument ...] [+ Method [argument ...]] ...
+' An argument ProgId{Name=value;...} is an object made by its ProgId, {1;2;...} an array of numbers.
 Imports System.IO
 Imports System.Reflection
 
@@ -23,13 +24,27 @@ Module Program
         For Each c In calls
             Console.WriteLine(String.Join(" ", c) & ":")
             Try
-                Print(CallByName(plugin, c(0), CallType.Method, c.Skip(1).Cast(Of Object).ToArray()), "  ")
+                Print(CallByName(plugin, c(0), CallType.Method, c.Skip(1).Select(AddressOf Argument).ToArray()), "  ")
             Catch ex As Exception
                 Console.WriteLine("  error: " & If(TypeOf ex Is TargetInvocationException, ex.InnerException, ex).Message)
                 failed = 1
             End Try
         Next
         Return failed
+    End Function
+
+    ' An argument ProgId{Name=value;...} is an object made by its ProgId with those properties, and
+    ' {1;2;...} an array of whole numbers; any other is the text itself.
+    Function Argument(text As String) As Object
+        Dim open = text.IndexOf("{"c)
+        If open < 0 OrElse Not text.EndsWith("}") Then Return text
+        Dim parts = text.Substring(open + 1, text.Length - open - 2).Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+        If open = 0 Then Return parts.Select(Function(p) CInt(p)).ToArray()
+        Dim made = CreateObject(text.Substring(0, open))
+        For Each part In parts
+            CallByName(made, part.Substring(0, part.IndexOf("="c)), CallType.Let, part.Substring(part.IndexOf("="c) + 1))
+        Next
+        Return made
     End Function
 
     ' Plain values as they are, an array's items one by one, another object's public properties.

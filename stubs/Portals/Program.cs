@@ -26,7 +26,7 @@ namespace Portals
             }
         }
 
-        // The first segment of the path names the service: /usage/..., /pnet/..., /orm/..., /audatex/...
+        // The first segment of the path names the service: /usage/..., /pnet/..., /orm/..., /audatex/..., /cyrodor/...
         static void Handle(HttpListenerContext context, string dataFolder)
         {
             var segments = context.Request.Url.Segments;
@@ -41,6 +41,7 @@ namespace Portals
                     case "pnet": Pnet.Handle(context, folder); break;
                     case "orm": Orm.Handle(context, folder); break;
                     case "audatex": Audatex.Handle(context, folder); break;
+                    case "cyrodor": Cyrodor.Handle(context, folder); break;
                     default: Reply(context, 404, "no such service"); break;
                 }
             }

@@ -57,7 +57,7 @@ namespace Taldetro.MTA.ActiveX
         UserRegistrationKey GetUserRegistrationKey(CompanyRecord companyRecord);
 
         // Returns the transformed version of an MTA job ID
-        string GetMTAJobID(string inMTAJobID, int inVariantID, ref int[] inPartArray);
+        string GetCYRODORJobID(string inCYRODORJobID, int inVariantID, ref int[] inPartArray);
 
         #region Registration
 

@@ -1,4 +1,4 @@
-using Taldetro.MTA.MTAWebService;
+using Taldetro.CYRODOR.CYRODORWebService;
 
 using System.Runtime.InteropServices;
 
@@ -30,7 +30,7 @@ namespace Taldetro.MTA.ActiveX {
         /// Copies the web service proxy's fields so COM callers never hold the proxy type. A null
         /// argument throws here.
         /// </summary>
-        public Operation (MTAWebService.Operation o) {
+        public Operation (Taldetro.CYRODOR.CYRODORWebService.Operation o) {
             id      = o.id;
             name    = o.name;
             order   = o.order;

@@ -1,4 +1,4 @@
-namespace Taldetro.MTA.MTAWebService {
+namespace Taldetro.CYRODOR.CYRODORWebService {
     using System.Diagnostics;
     using System.Web.Services;
     using System.ComponentModel;
@@ -12,7 +12,7 @@ namespace Taldetro.MTA.MTAWebService {
     [System.ComponentModel.DesignerCategoryAttribute("code")]
     [System.Runtime.InteropServices.ComVisible(false)]
     [System.Web.Services.WebServiceBindingAttribute(Name="MTASoapBinding", Namespace="http://www.quotesvc.example/WebServices")]
-    public class MTA : Microsoft.Web.Services3.WebServicesClientProtocol {
+    public class CYRODOR : Microsoft.Web.Services3.WebServicesClientProtocol {
         
         private System.Threading.SendOrPostCallback GetSundryItemsOperationCompleted;
         
@@ -48,7 +48,7 @@ namespace Taldetro.MTA.MTAWebService {
         
         private System.Threading.SendOrPostCallback getUserRegistrationKeyOperationCompleted;
         
-        private System.Threading.SendOrPostCallback GetMTAJobIDOperationCompleted;
+        private System.Threading.SendOrPostCallback GetCYRODORJobIDOperationCompleted;
         
         private System.Threading.SendOrPostCallback GetRepairOperationCompleted;
         
@@ -56,7 +56,7 @@ namespace Taldetro.MTA.MTAWebService {
 
         private bool useDefaultCredentialsSetExplicitly;
         
-        public MTA() {
+        public CYRODOR() {
             this.Url = "http://mtaserver.example:80/WebServices/MTA";
             if ((this.IsLocalFileSystemWebService(this.Url) == true)) {
                 this.UseDefaultCredentials = true;
@@ -127,7 +127,7 @@ namespace Taldetro.MTA.MTAWebService {
         
         public event getUserRegistrationKeyCompletedEventHandler getUserRegistrationKeyCompleted;
         
-        public event GetMTAJobIDCompletedEventHandler GetMTAJobIDCompleted;
+        public event GetCYRODORJobIDCompletedEventHandler GetCYRODORJobIDCompleted;
         
         public event GetRepairCompletedEventHandler GetRepairCompleted;
         
@@ -648,34 +648,34 @@ namespace Taldetro.MTA.MTAWebService {
         [System.Runtime.InteropServices.ComVisible(false)]
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace="http://www.quotesvc.example/WebServices", ResponseNamespace="http://www.quotesvc.example/WebServices", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         [return: System.Xml.Serialization.XmlElementAttribute("return")]
-        public string GetMTAJobID(string inMTAJobID, int inVariantID, int[] inPartArray) {
-            object[] results = this.Invoke("GetMTAJobID", new object[] {
-                        inMTAJobID,
+        public string GetCYRODORJobID(string inCYRODORJobID, int inVariantID, int[] inPartArray) {
+            object[] results = this.Invoke("GetCYRODORJobID", new object[] {
+                        inCYRODORJobID,
                         inVariantID,
                         inPartArray});
             return ((string)(results[0]));
         }
         
         [System.Runtime.InteropServices.ComVisible(false)]
-        public void GetMTAJobIDAsync(string inMTAJobID, int inVariantID, int[] inPartArray) {
-            this.GetMTAJobIDAsync(inMTAJobID, inVariantID, inPartArray, null);
+        public void GetCYRODORJobIDAsync(string inCYRODORJobID, int inVariantID, int[] inPartArray) {
+            this.GetCYRODORJobIDAsync(inCYRODORJobID, inVariantID, inPartArray, null);
         }
         
         [System.Runtime.InteropServices.ComVisible(false)]
-        public void GetMTAJobIDAsync(string inMTAJobID, int inVariantID, int[] inPartArray, object userState) {
-            if ((this.GetMTAJobIDOperationCompleted == null)) {
-                this.GetMTAJobIDOperationCompleted = new System.Threading.SendOrPostCallback(this.OnGetMTAJobIDOperationCompleted);
+        public void GetCYRODORJobIDAsync(string inCYRODORJobID, int inVariantID, int[] inPartArray, object userState) {
+            if ((this.GetCYRODORJobIDOperationCompleted == null)) {
+                this.GetCYRODORJobIDOperationCompleted = new System.Threading.SendOrPostCallback(this.OnGetCYRODORJobIDOperationCompleted);
             }
-            this.InvokeAsync("GetMTAJobID", new object[] {
-                        inMTAJobID,
+            this.InvokeAsync("GetCYRODORJobID", new object[] {
+                        inCYRODORJobID,
                         inVariantID,
-                        inPartArray}, this.GetMTAJobIDOperationCompleted, userState);
+                        inPartArray}, this.GetCYRODORJobIDOperationCompleted, userState);
         }
         
-        private void OnGetMTAJobIDOperationCompleted(object arg) {
-            if ((this.GetMTAJobIDCompleted != null)) {
+        private void OnGetCYRODORJobIDOperationCompleted(object arg) {
+            if ((this.GetCYRODORJobIDCompleted != null)) {
                 System.Web.Services.Protocols.InvokeCompletedEventArgs invokeArgs = ((System.Web.Services.Protocols.InvokeCompletedEventArgs)(arg));
-                this.GetMTAJobIDCompleted(this, new GetMTAJobIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
+                this.GetCYRODORJobIDCompleted(this, new GetCYRODORJobIDCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState));
             }
         }
         
