@@ -226,7 +226,7 @@ Class MYOBGeneral
                                     "', AccountName = '" + Replace(acc.Name, "'", "''") + "',AccountNumber = '" & qOut(acc.DisplayID) &
                                     "',Taxcodeid = '" & findTaxId(acc.TaxCode) & "',TaxCodeUID = '" & If(acc.TaxCode IsNot Nothing, acc.TaxCode.UID.ToString(), "") &
                                     "',AccountDescription = '" & If(acc.Description IsNot Nothing, qOut(acc.Description), "") & "'," &
-                                    "UID= '" & acc.UID.ToString() & " ',Updated=1 " & "where UID = '" & acc.UID.ToString() & "' "
+                                    "UID= '" & acc.UID.ToString() & "',Updated=1 " & "where UID = '" & acc.UID.ToString() & "' "
                             Else
                                 sqlStr = "Insert Into Accounts  (AccountID, IsInactive, AccountName, AccountNumber, TaxCodeUID, TaxCodeID, AccountDescription, UID, Updated) values (" &
                                       CStr(getId("Accounts")) & ",'" & acc.IsActive & "','" & Replace(acc.Name, "'", "''") & "','" &

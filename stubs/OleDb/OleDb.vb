@@ -60,12 +60,12 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbCommand
         Public ReadOnly Property Parameters As New OleDbParameterCollection
+        Friend ReadOnly Connection As OleDbConnection
         Private ReadOnly _text As String
-        Private ReadOnly _connection As OleDbConnection
 
         Public Sub New(ByVal text As String, ByVal connection As OleDbConnection)
             _text = text
-            _connection = connection
+            Me.Connection = connection
         End Sub
 
         Public Function ExecuteNonQuery() As Integer
@@ -76,7 +76,7 @@ Namespace Global.System.Data.OleDb
 
         ' Parameters are bound by position, as OLE DB binds them, whatever their names.
         Friend Function Prepare() As SqliteCommand
-            Dim command = _connection.Sqlite.CreateCommand()
+            Dim command = Connection.Sqlite.CreateCommand()
             command.CommandText = Jet.ToSqlite(_text)
             For Each parameter In Parameters
                 command.Parameters.Add(New SqliteParameter With {.Value = If(parameter.Value, DBNull.Value)})
@@ -86,31 +86,58 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbDataAdapter
-        Private ReadOnly _command As OleDbCommand
+        Friend ReadOnly SelectCommand As OleDbCommand
+        Public Property UpdateCommand As OleDbCommand
 
         Public Sub New(ByVal command As OleDbCommand)
-            _command = command
+            SelectCommand = command
         End Sub
 
         Public Function Fill(ByVal table As DataTable) As Integer
-            Using adapter As New SqliteDataAdapter(_command.Prepare())
+            Using adapter As New SqliteDataAdapter(SelectCommand.Prepare())
                 Return adapter.Fill(table)
+            End Using
+        End Function
+    End Class
+
+    Public Class OleDbCommandBuilder
+        Private ReadOnly _adapter As OleDbDataAdapter
+
+        Public Sub New(ByVal adapter As OleDbDataAdapter)
+            _adapter = adapter
+        End Sub
+
+        ' The UPDATE that SQLite's builder derives from the adapter's query; like Jet's, it needs a
+        ' key column in that query.
+        Public Function GetUpdateCommand(ByVal useColumnsForParameterNames As Boolean) As OleDbCommand
+            Using adapter As New SqliteDataAdapter(_adapter.SelectCommand.Prepare()), builder As New SqliteCommandBuilder(adapter)
+                Return New OleDbCommand(builder.GetUpdateCommand(useColumnsForParameterNames).CommandText, _adapter.SelectCommand.Connection)
             End Using
         End Function
     End Class
 
     Friend NotInheritable Class Jet
         ' Dates are kept as 'YYYY-MM-DD HH:MM:SS' text, so a Jet literal #M/D/YYYY[ H:MM[:SS][ AM]]#
-        ' becomes that text; DELETE t.col FROM t is SQLite's DELETE FROM t; every parameter mark
-        ' (? or @name) outside quotes becomes ?; Left( is JetLeft(, since LEFT is a word of SQLite's.
+        ' and a five-digit date serial compared with < or > become that text; DELETE t.col FROM t
+        ' is SQLite's DELETE FROM t; every parameter mark (? or @name) outside quotes becomes ?;
+        ' Left( is JetLeft(, since LEFT is a word of SQLite's.
         Friend Shared Function ToSqlite(ByVal sql As String) As String
-            sql = Regex.Replace(sql, "'[^']*'|#([^#']+)#|\?|@\w+|\bLeft\s*\(", AddressOf Rewrite, RegexOptions.IgnoreCase)
+            sql = Regex.Replace(sql, "'[^']*'|#([^#']+)#|\?|@\w+|\bLeft\s*\(|([<>]=?\s*)(\d{5})\b", AddressOf Rewrite, RegexOptions.IgnoreCase)
+            ' INSERT INTO t SELECT a AS x, b FROM: Jet fills the columns of t that the select names.
+            Dim insert = Regex.Match(sql, "^\s*INSERT\s+INTO\s+\w+", RegexOptions.IgnoreCase)
+            Dim selected = Regex.Match(sql, "^\s*INSERT\s+INTO\s+\w+\s+SELECT\s+(.+?)\s+FROM\s", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If selected.Success Then
+                Dim columns = selected.Groups(1).Value.Split(","c).Select(Function(c) Regex.Match(c.Trim(), "\w+$").Value)
+                sql = insert.Value & " (" & String.Join(", ", columns) & ")" & sql.Substring(insert.Length)
+            End If
             Return Regex.Replace(sql, "^\s*DELETE\s+[\w.\[\]*]+\s+FROM\b", "DELETE FROM", RegexOptions.IgnoreCase)
         End Function
 
         Private Shared Function Rewrite(ByVal m As Match) As String
             If m.Value.StartsWith("'") Then Return m.Value
             If m.Value.EndsWith("(") Then Return "JetLeft("
+            ' A date compared with a number: Jet reads the number as a date serial (OADate).
+            If m.Groups(3).Success Then Return m.Groups(2).Value & "'" & Date.FromOADate(CDbl(m.Groups(3).Value)).ToString("yyyy-MM-dd HH:mm:ss") & "'"
             If m.Groups(1).Success Then
                 Return "'" & Date.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd HH:mm:ss") & "'"
             End If
