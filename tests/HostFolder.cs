@@ -44,9 +44,10 @@ namespace Backend.Tests
             start.EnvironmentVariables["MONO_REGISTRY_PATH"] = Path.Combine(Folder, "registry");
             using (var host = Process.Start(start))
             {
-                var output = host.StandardOutput.ReadToEnd();
-                host.WaitForExit();
-                return output;
+                // A message box would wait for a click: a run that hangs is ended after two minutes.
+                var output = host.StandardOutput.ReadToEndAsync();
+                if (!host.WaitForExit(120000)) host.Kill();
+                return output.Result;
             }
         }
 

@@ -41,9 +41,10 @@ Namespace Global.Backend.Tests
                 .WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
             start.EnvironmentVariables("MONO_IOMAP") = "all"
             Using host = Process.Start(start)
-                Dim output = host.StandardOutput.ReadToEnd()
-                host.WaitForExit()
-                Return output
+                ' A message box would wait for a click: a run that hangs is ended after two minutes.
+                Dim output = host.StandardOutput.ReadToEndAsync()
+                If Not host.WaitForExit(120000) Then host.Kill()
+                Return output.Result
             End Using
         End Function
 
