@@ -162,8 +162,8 @@ Public Class TelraVel
 
     ''' <summary>
     ''' valdetiaType 2 sends each section through the claim number and display name calls; other types
-    ''' send parts only, by request number. supFlag is stored as the delta flag. Any exception
-    ''' returns "Oops".
+    ''' send parts only, type 1 by claim number and display name as its download does, type 0 by
+    ''' request number. supFlag is stored as the delta flag. Any exception returns "Oops".
     ''' </summary>
     Public Function UploadQuote(ByVal uid As String, ByVal pwd As String, ByVal requestNumber As String, ByVal requestVersionNumber As String, ByVal CompCode As String, ByVal QNo As Integer, ByVal supFlag As Boolean, ByVal valdetiaType As Integer) As String
         setParams(uid, pwd, requestNumber, requestVersionNumber, CompCode, QNo, supFlag, valdetiaType)
