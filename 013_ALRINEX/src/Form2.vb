@@ -212,7 +212,7 @@ Public Class Form2
                 For i = 0 To DataAccess.RowCount() - 1
                     If DataAccess.Rows(i).Cells(0).Value = True Then
                         ChksinceReset += 1
-                        If ChksinceReset = 1 Then newdate = DataAccess.Rows(CheckrowSplit).Cells(3).Value
+                        If ChksinceReset = 1 Then newdate = DTReset.Value
                         CheckrowSplit = i
                         checktext &= ",""" & DataAccess.Rows(i).Cells("Transtamp").Value & """"
                     End If
@@ -265,7 +265,7 @@ Public Class Form2
     End Sub
     ''' <summary>
     ''' These persist between PrintPage calls so each page resumes where the last one stopped. mRow
-    ''' returns to 0 once every row is printed, ready for the next preview.
+    ''' returns to 0 and newpage to True once every row is printed, ready for the next preview.
     ''' </summary>
     Private mRow As Integer = 0
     Private newpage As Boolean = True
@@ -302,22 +302,21 @@ Public Class Form2
                         h = Math.Max(h, r.Height)
                     End If
                 Next
+                ' The header pass drew no row, so mRow stays on the row it measured.
+                If Not newpage Then mRow += 1
                 newpage = False
                 y += h
-                mRow += 1
 
                 ' Breaks when one more row of the same height would pass the bottom margin.
                 If y + h > e.MarginBounds.Bottom Then
                     e.HasMorePages = True
-                    ' Stepping back one row offsets the increment made by the header pass on the
-                    ' next page, so the row after the break is not skipped.
-                    mRow -= 1
                     newpage = True
                     Return
                 End If
             End While
 
             mRow = 0
+            newpage = True
         End With
     End Sub
 

@@ -222,14 +222,14 @@ Class MYOBGeneral
                     For Each acc As Version2.GeneralLedger.Account In accounts
                         Try
                             If uidExist(acc.UID.ToString(), "Accounts") Then
-                                sqlStr = "Update Accounts  set IsInactive= '" & acc.IsActive &
+                                sqlStr = "Update Accounts  set IsInactive= '" & (Not acc.IsActive) &
                                     "', AccountName = '" + Replace(acc.Name, "'", "''") + "',AccountNumber = '" & qOut(acc.DisplayID) &
                                     "',Taxcodeid = '" & findTaxId(acc.TaxCode) & "',TaxCodeUID = '" & If(acc.TaxCode IsNot Nothing, acc.TaxCode.UID.ToString(), "") &
                                     "',AccountDescription = '" & If(acc.Description IsNot Nothing, qOut(acc.Description), "") & "'," &
                                     "UID= '" & acc.UID.ToString() & "',Updated=1 " & "where UID = '" & acc.UID.ToString() & "' "
                             Else
                                 sqlStr = "Insert Into Accounts  (AccountID, IsInactive, AccountName, AccountNumber, TaxCodeUID, TaxCodeID, AccountDescription, UID, Updated) values (" &
-                                      CStr(getId("Accounts")) & ",'" & acc.IsActive & "','" & Replace(acc.Name, "'", "''") & "','" &
+                                      CStr(getId("Accounts")) & ",'" & (Not acc.IsActive) & "','" & Replace(acc.Name, "'", "''") & "','" &
                                       qOut(acc.DisplayID) & "','" & If(acc.TaxCode IsNot Nothing, acc.TaxCode.UID.ToString(), "") & "'," & findTaxId(acc.TaxCode) & ",'" & If(acc.Description IsNot Nothing, qOut(acc.Description), "") & "','" & acc.UID.ToString() & "', 1 ) "
                             End If
 
@@ -479,6 +479,7 @@ Class MYOBGeneral
                     exitOnL1 = True
                 End If
             Loop
+            checkDeletedRec(supplTable)
 
         Catch ex As Exception
             writeToLog(String.Format("loadSuppliers - {0}", ex.Message))

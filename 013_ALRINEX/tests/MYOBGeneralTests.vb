@@ -81,9 +81,11 @@ Public Class MYOBGeneralTests
     <Fact>
     Public Sub AccountsBringTheTaxCodesAndTheAccountsThatAreNotHeaders()
         Run(3)
+        Assert.Equal({"False", "False"}, Values("MYOBExport", "SELECT IsInactive FROM Accounts ORDER BY AccountID"))
+        Company("Account", Company("Account").Replace("""Description"": ""Parts"", ""IsActive"": true", """Description"": ""Parts"", ""IsActive"": false"))
         Run(3)
         Assert.Equal({"GST|10|1", "FRE|0|1"}, Values("MYOBExport", "SELECT TaxCode, TaxPercentageRate, Updated FROM Taxcodes ORDER BY TaxcodeID"))
-        Assert.Equal({"4-1000|Sales|1", "5-1000|Parts purchases|1"}, Values("MYOBExport", "SELECT AccountNumber, AccountName, TaxCodeID FROM Accounts ORDER BY AccountID"))
+        Assert.Equal({"4-1000|Sales|1|False", "5-1000|Parts purchases|1|True"}, Values("MYOBExport", "SELECT AccountNumber, AccountName, TaxCodeID, IsInactive FROM Accounts ORDER BY AccountID"))
     End Sub
 
     <Fact>
@@ -105,11 +107,15 @@ Public Class MYOBGeneralTests
     End Sub
 
     <Fact>
-    Public Sub SupplierCardsGoToCardsAndSuppliers()
+    Public Sub SupplierCardsGoToCardsAndSuppliersAndAreMarkedWhenGone()
         Run(3)
         Run(2)
         Assert.Equal({"SUP001|S|98 765 432 109|2|Parramatta"}, Values("MYOBExport", "SELECT CardID, CardTypeId, ABN, AccountID, City FROM Cards"))
         Assert.Equal({"SUP001|Parts Direct|2|N"}, Values("MYOBExport", "SELECT SupplierID, Name, ExpenseAccountID, UseSupplierTaxCode FROM Suppliers"))
+
+        Company("Supplier", Company("Supplier").Replace("""IsActive"": true", """IsActive"": false"))
+        Run(2)
+        Assert.Equal({"Y|Y"}, Values("MYOBExport", "SELECT Cards.IsInactive, Suppliers.IsInactive FROM Cards, Suppliers"))
     End Sub
 
     <Fact>
@@ -141,11 +147,18 @@ Public Class MYOBGeneralTests
         Dim today = Date.Today.ToString("yyyy-MM-dd") & " 00:00:00"
         Query("MYOBExport", "INSERT INTO Export (CardType, CardId, Seq, CardName, Trandescr, TranDate, Account, QuoteNo, InvNumber, Amount, ExportDate, TranStamp) VALUES " &
               "('C', 1, 1, 'Acme', 'Quote 42', '" & today & "', '4-1000', 42, 'INV42', 550, NULL, 'T1'), ('C', 1, 2, 'Acme', 'Quote 42', '" & today & "', '4-1000', 42, 'INV42', 220, NULL, 'T1'), " &
-              "('C', 1, 1, 'Acme', 'Quote 43', '" & today & "', '4-1000', 43, 'INV43', 90, '" & today & "', 'T5'), ('S', 2, 1, 'Parts', 'Parts 42', '" & today & "', '5-1000', 42, 'PD-1', 495, NULL, 'T2');")
+              "('C', 1, 1, 'Acme', 'Quote 43', '" & today & "', '4-1000', 43, 'INV43', 90, '" & today & "', 'T5'), ('S', 2, 1, 'Parts', 'Parts 42', '" & today & "', '5-1000', 42, 'PD-1', 495, NULL, 'T2'), " &
+              "('C', 1, 1, 'Acme', 'Quote 44', '" & today & "', '4-1000', 44, 'INV44', 30, NULL, 'T6');")
         Using form As New Form2()
             form.Show()
             Dim shown = Function() form.DataAccess.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("TranStamp").Value)).ToArray()
-            Assert.Equal({"T1", "T1"}, shown())
+            Assert.Equal({"T1", "T1", "T6"}, shown())
+
+            form.DataAccess.Rows(2).Cells(0).Value = True
+            form.RBdate.Checked = True
+            form.DTReset.Value = New Date(2026, 11, 20)
+            form.cmdRec.PerformClick()
+            Assert.Equal({"2026-11-20"}, Values("MYOBExport", "SELECT strftime('%Y-%m-%d', TranDate) FROM Export WHERE TranStamp = 'T6'"))
 
             form.txtQno.Text = "43"
             form.cmbTrans.SelectedIndex = 1
@@ -162,8 +175,12 @@ Public Class MYOBGeneralTests
             form.txtQno.Text = ""
             form.cmbTrans.SelectedIndex = 0
             form.cmdRefresh.PerformClick()
-            form.PrintDocument1.Print()
-            Assert.Single(preview.GetPreviewPageInfo())
+            ' Each print rules a line above and below the header and every grid row, down the first column.
+            For Each pass In {1, 2}
+                form.PrintDocument1.Print()
+                Dim page = CType(Assert.Single(preview.GetPreviewPageInfo()).Image, Bitmap)
+                Assert.Equal(form.DataAccess.RowCount + 2, Enumerable.Range(1, page.Height - 1).Count(Function(y) page.GetPixel(150, y).GetBrightness() < 0.5 AndAlso page.GetPixel(150, y - 1).GetBrightness() >= 0.5))
+            Next
         End Using
     End Sub
 
