@@ -50,8 +50,9 @@ namespace Taldetro.Tests
             Assert.Contains("GetMakeList:\n  error: Unknown user", Run("GetMakeList"));
             Assert.Empty(AccessChecks());
 
-            Assert.EndsWith("  Login = username not needed\n  Password = password not needed\n", Run("GetUserRegistrationKey", "Taldetro.CYRODOR.ActiveX.CompanyRecord{BusinessName=Acme;City=Sydney}"));
+            var key = Run("GetUserRegistrationKey", "Taldetro.CYRODOR.ActiveX.CompanyRecord{BusinessName=Acme;City=Sydney}");
             var issued = File.ReadAllLines(portal.File("cyrodor", "users.txt")).Single().Split(':');
+            Assert.EndsWith("  Login = " + issued[0] + "\n  Password = " + issued[1] + "\n", key);
             Assert.Contains(">" + issued[0] + "<", File.ReadAllText(host.File("registry", "LocalMachine", "software", "e-cyrodor", "values.xml")));
 
             Assert.EndsWith("GetMakeList:\n  - MakeId = TOY\n  - MakeName = TOYOTA\n", Run("GetMakeList"));

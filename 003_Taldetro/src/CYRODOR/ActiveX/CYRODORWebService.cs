@@ -525,11 +525,6 @@ namespace Taldetro.CYRODOR.ActiveX
 			UsernameToken userToken = new UsernameToken(mRegisterUsername, mRegisterPwd, PasswordOption.SendPlainText);
 			mMTAWS.RequestSoapContext.Security.Tokens.Add(userToken);
 
-			// The login and password will be replaced after the registration, but need to 
-			// have valid values at the time of the call in order for it to be accepted by WS
-			keyVal.Login = "username not needed";
-			keyVal.Password = "password not needed";
-
 			// Fill in the company record data
 			Taldetro.CYRODOR.CYRODORWebService.CompanyRecord companyReq = new Taldetro.CYRODOR.CYRODORWebService.CompanyRecord();
 			companyReq.businessName = companyRecord.BusinessName;
@@ -550,6 +545,9 @@ namespace Taldetro.CYRODOR.ActiveX
 
 			// Perform the actual registration action against the server
 			Taldetro.CYRODOR.CYRODORWebService.UserRegistrationKey userRegKey = mMTAWS.registerUser(companyReq, machineInfo);
+			// Hand back the login and password that the registration issued
+			keyVal.Login = userRegKey.login;
+			keyVal.Password = userRegKey.password;
 
 			RegistryKey localKey;
 			localKey = Registry.LocalMachine;
