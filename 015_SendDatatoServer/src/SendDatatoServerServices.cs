@@ -126,7 +126,7 @@ namespace SendDatatoServer
                     var resStream = response.GetResponseStream();
                     var streamReader = new StreamReader(resStream);
                     string dataInfo = streamReader.ReadToEnd();
-                response.Close();
+                    response.Close();
 
                     if (response.StatusCode == HttpStatusCode.OK)
                     {
