@@ -725,6 +725,8 @@ ext:
             r = Audatex.PartType.EXCH
         ElseIf itemType = "SH" Then
             r = Audatex.PartType.RECY
+        ElseIf itemType = "AP" Then
+            r = Audatex.PartType.ALTN
         ElseIf itemType = "NG" Then
             r = Audatex.PartType.CAFT
         Else

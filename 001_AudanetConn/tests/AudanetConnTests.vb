@@ -31,9 +31,12 @@ Public Class AudanetConnTests
 
     <Fact>
     Public Sub UploadQuoteSendsThePartsAndWritesWhatComesBack()
+        _host.Query("EQ", "INSERT INTO ItemTypes VALUES ('AP', 'Alternative part', 'PRT', 0, 0, 1);" &
+                    "INSERT INTO QuoteDetails (CompCode, QuoteNo, AudaLine, AudaType, ItemType, Description, HoursQuoted, DollarsQuoted, Rate, PartLine, PartNumber, Deleted) VALUES ('ACME', 42, 6, 'N', 'AP', 'Mirror', 1, 90, 0, 1, 'MR-1', 0);")
         Assert.EndsWith("  DB/ValdeTia/Parts_42.txt" & vbLf, Run("UploadQuote", "u", "p", "ABC1", "1", "ACME", "42", "7", "False", "False"))
         Assert.Contains("<partNumber>HL-2</partNumber>", Received("ABC1", "submitParts"))
-        Assert.Equal(2, IO.File.ReadAllLines(_host.File("DB", "ValdeTia", "Parts_42.txt")).Length)
+        Assert.Matches("<partType>ALTN</partType>.*<partNumber>MR-1</partNumber>", Received("ABC1", "submitParts"))
+        Assert.Equal(3, IO.File.ReadAllLines(_host.File("DB", "ValdeTia", "Parts_42.txt")).Length)
     End Sub
 
     <Fact>
