@@ -44,6 +44,9 @@ Public Class MailWebAN2Tests
         Next
         Assert.Equal(12, saved.Length)
         Assert.Empty(Directory.GetFiles(_portal.File("pnet", "mail", "")))
+        ' The backout request, from 005's third reference piece, carries its credential in 011's namespace.
+        Dim credentialNamespace = Function(request As String) XDocument.Load(_portal.File("pnet", "received", request & ".xml")).Root.Elements().First(Function(e) e.Name.LocalName = "credential").Name.NamespaceName
+        Assert.Equal(credentialNamespace("MQREQ_getQuoteRequest"), credentialNamespace("MBCQR_getBackoutCancelledQR"))
     End Sub
 
     <Fact>

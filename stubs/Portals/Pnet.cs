@@ -2,7 +2,8 @@
 // holds the mail it serves, mail/<messageId>_<TYPE>.xml (the inner XML of the reply to that mail's
 // get operation), and photos/<quoteRequestNumber>_<version>_<imageId>.jpg; what it receives is
 // numbered and kept: quotes/<n>.xml with their photos in quotes/<n>/, statuses/<n>.xml and
-// invoices/<n>.xml. A quote that announces images stays Draft until they have all arrived.
+// invoices/<n>.xml; each mail's get request is kept as received/<messageId>_<operation>.xml. A
+// quote that announces images stays Draft until they have all arrived.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -82,6 +83,7 @@ namespace Portals
                 default:
                     if (message == null) { Soap.Fault(context, "No mail " + messageId); return; }
                     if (!Operations[message.Type].Contains(operation)) { Soap.Fault(context, "Mail " + messageId + " is a " + message.Type); return; }
+                    File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(folder, "received")).FullName, messageId + "_" + operation + ".xml"), request.OuterXml);
                     reply = File.ReadAllText(message.File);
                     break;
             }

@@ -2,10 +2,20 @@ Imports System.Xml.Serialization
 
 ' The third piece of the Quote4 reference: the enums, the messages that Reference.vb and
 ' Reference.2.vb lack, and the completion delegates and event data of Quote4's ...Async calls.
-' 011 compiles it too (QUOTE4_1), into its own namespace MailWebAN.PNET, for Quote4_1.
+' 011 compiles it too (QUOTE4_1), into its own namespace MailWebAN.PNET, for Quote4_1, where its
+' messages take Quote4_1's namespace.
 #If Not QUOTE4_1 Then
 Namespace PNET
 #End If
+
+    ''' <summary>The namespace of the messages below: Quote4's, or Quote4_1's where 011 compiles them.</summary>
+    Friend Module Quote4Messages
+#If QUOTE4_1 Then
+        Friend Const XmlNamespace As String = "http://quote4_1.webservice.pnet.suncorp.com.au"
+#Else
+        Friend Const XmlNamespace As String = "http://quote4.webservice.pnet.solvatra.com.au"
+#End If
+    End Module
 
     ''' <summary>The mail types that PNetMail reads; XmlSerializer refuses any other value.</summary>
     Public Enum MailType
@@ -115,26 +125,26 @@ Namespace PNET
         OTHER
     End Enum
 
-    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")>  _
+    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:=Quote4Messages.XmlNamespace)>  _
     Public Class getBackoutAssmntResponse
     End Class
 
-    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")>  _
+    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:=Quote4Messages.XmlNamespace)>  _
     Public Class getBackoutCancelledQR
         Public Property credential() As Credential
         Public Property messageId() As String
     End Class
 
-    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")>  _
+    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:=Quote4Messages.XmlNamespace)>  _
     Public Class getBackoutCancelledQRResponse
     End Class
 
-    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")>  _
+    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:=Quote4Messages.XmlNamespace)>  _
     Public Class updateRepairStatus
         Public Property credential() As Credential
     End Class
 
-    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://quote4.webservice.pnet.solvatra.com.au")>  _
+    <XmlTypeAttribute(AnonymousType:=True, [Namespace]:=Quote4Messages.XmlNamespace)>  _
     Public Class updateRepairStatusResponse
     End Class
 
