@@ -10,6 +10,8 @@ Namespace Global.Backend.Tests
         Implements IDisposable
 
         Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "host-" & Guid.NewGuid().ToString("N"))
+        ''' <summary>The locale Host.exe runs in (LC_ALL), when not the machine's.</summary>
+        Public Locale As String
         Private ReadOnly _root As String
 
         Public Sub New(portal As Portal)
@@ -40,6 +42,7 @@ Namespace Global.Backend.Tests
             Dim start As New ProcessStartInfo("mono", "Host.exe " & String.Join(" ", args.Select(Function(a) """" & a.Replace("""", "\""") & """"))) With {
                 .WorkingDirectory = Folder, .UseShellExecute = False, .RedirectStandardOutput = True}
             start.EnvironmentVariables("MONO_IOMAP") = "all"
+            If Locale IsNot Nothing Then start.EnvironmentVariables("LC_ALL") = Locale
             Using host = Process.Start(start)
                 ' A message box would wait for a click: a run that hangs is ended after two minutes.
                 Dim output = host.StandardOutput.ReadToEndAsync()

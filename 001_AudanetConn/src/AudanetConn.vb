@@ -159,7 +159,7 @@ ext:
                     response = svc.submitParts(req)
                 End Using
                 lstext = response.serviceResponse.Message
-                If response.serviceResponse.Severity = 0 AndAlso response.nonAudaNetParts IsNot Nothing Then
+                If response.serviceResponse.Severity = 0 Then
                     Dim lin = fillOutPaTable(response, QNo)
                     If lin = 0 Then
                         lstext = "N"
@@ -212,6 +212,8 @@ ext:
                         If vehresponse.serviceResponse.Severity = 0 Then
                             processClaim(claimResponse.claim, vehresponse.vehicle, claimId, dispId, CompCode, QuoteNo)
                             processVeh(vehresponse.vehicle, QuoteNo)
+                        Else
+                            extext = vehresponse.serviceResponse.Message
                         End If
                     Finally
                         If oVehic IsNot Nothing Then
@@ -224,7 +226,7 @@ ext:
             End Using
             If claimResponse.claim Is Nothing Then
                 extext = claimResponse.serviceResponse.Message
-            Else
+            ElseIf extext Is Nothing Then
                 extext = "Done"
             End If
 
@@ -1017,10 +1019,10 @@ ext:
                 & ", CustName=?,InsCoCode=?,ClaimNo=?" _
                 & ",VehMake=?,VehModel=?,VehColour=?,Rego=?,ChassisNo=?" _
                 & ",Odometr=?,InsuranceExcess=?,DateAssessed=?" _
-                & ",ClaimId=?,DisplayId=? where COmpcode =? and QuoteNo=?"
+                & ",ClaimId=?,DisplayId=? where ClaimId =? and DisplayId=?"
             lvals = New Object() {CompCode, QuoteNo, custName, findIncsoCode(qclaim.workProvider),
                 If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
-                If(vehresponse.make IsNot Nothing, vehresponse.make, ""),
+                If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                 If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
                 If(vehresponse.color IsNot Nothing, vehresponse.color, ""),
                 If(vehresponse.registration IsNot Nothing, vehresponse.registration, ""),
@@ -1028,16 +1030,17 @@ ext:
                 vehresponse.odometer.ToString,
                 qclaim.totalExcessAmount,
                 qclaim.bookingAppointmentDateTime,
-                claimId, dispId, CompCode, QuoteNo}
+                claimId, dispId, claimId, dispId}
 
             qstat = "Update Address set CompCode =?,QuoteNo=?" _
                 & ",PhoneNo1=?,MobPhoneNo=?,Email=?" _
-                & ",AddrType='QUOTE' where COmpcode =? and QuoteNo=?"
+                & ",AddrType='QUOTE' where exists (select * from QuoteHeader where ClaimId =? and DisplayId=?" _
+                & " and QuoteHeader.CompCode = Address.CompCode and QuoteHeader.QuoteNo = Address.QuoteNo)"
             qvals = New Object() {CompCode, QuoteNo,
                 If(qclaim.mainContact.phone IsNot Nothing, qclaim.mainContact.phone, ""),
                 If(qclaim.mainContact.mobile IsNot Nothing, qclaim.mainContact.mobile, ""),
                 If(qclaim.mainContact.email IsNot Nothing, qclaim.mainContact.email, ""),
-                CompCode, QuoteNo}
+                claimId, dispId}
         Else
             lstat = "Insert into QuoteHeader (CompCode, QuoteNo, CustName, InsCoCode, ClaimNo, VehMake, VehModel, VehColour, Rego, ChassisNo, Odometr, InsuranceExcess, DateAssessed, ClaimId, DisplayId) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             lvals = New Object() {CompCode, QuoteNo, custName,
@@ -1059,8 +1062,9 @@ ext:
                 If(qclaim.mainContact.mobile IsNot Nothing, qclaim.mainContact.mobile, ""),
                 If(qclaim.mainContact.email IsNot Nothing, qclaim.mainContact.email, "")}
         End If
-        executeSql(lstat, _audadbLoc, lvals)
+        ' The address goes first, while the header still holds the quote it was stored under.
         executeSql(qstat, _audadbLoc, qvals)
+        executeSql(lstat, _audadbLoc, lvals)
         'ARCHIVE AS CLAIM FILE (for oppurtunity to pull up something by claim number etc )
         Try
             Dim cfile = axNleName(QuoteNo.ToString, "C")
@@ -1129,8 +1133,8 @@ ext:
     End Function
 
     Private Sub logValdeTiaCalcId(calcNo, claimId, dispId)
-        Dim lstat = "Update Tasks  set calculationId=?, " & "Updated=#" & Now & "# " & "where claimNumber= ? and displayName =?"
-        executeSql(lstat, _audadbLoc, calcNo, claimId, dispId)
+        Dim lstat = "Update Tasks  set calculationId=?, " & "Updated=? " & "where claimNumber= ? and displayName =?"
+        executeSql(lstat, _audadbLoc, calcNo, Now, claimId, dispId)
         Return
     End Sub
     Private Function checkValdeTiaCalcId(calcNo, claimId, dispId)

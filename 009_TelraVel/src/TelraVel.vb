@@ -182,8 +182,8 @@ Public Class TelraVel
 
     ''' <summary>
     ''' Fetches the claim, then the vehicle, with the same identifiers. Local rows are written only
-    ''' when both calls return severity 0. The result is "Done" whenever a claim came back, even if
-    ''' the vehicle call failed.
+    ''' when both calls return severity 0. The result is "Done" when a claim came back and the
+    ''' vehicle call succeeded, else the service's message.
     ''' </summary>
     Public Function DownloadValdeTiaClaim(ByVal uid As String, ByVal pwd As String, ByVal CompCode As String, ByVal QuoteNo As Integer, ByVal claimId As String, ByVal dispId As String) As String
 
@@ -240,6 +240,8 @@ Public Class TelraVel
                         If gvResp.serviceResponse.Severity = 0 Then
                             processClaim(gcResp.claim, gvResp.vehicle, claimId, dispId, CompCode, QuoteNo)
                             processVeh(gvResp.vehicle, QuoteNo)
+                        Else
+                            msg = gvResp.serviceResponse.Message
                         End If
                     End Using
 
@@ -248,7 +250,7 @@ Public Class TelraVel
 
             If gcResp.claim Is Nothing Then
                 msg = gcResp.serviceResponse.Message
-            Else
+            ElseIf msg Is Nothing Then
                 msg = "Done"
             End If
 
@@ -1516,9 +1518,9 @@ Public Class TelraVel
 
     ''' <summary>
     ''' The customer name is the company name when present, else "first last". An existing
-    ''' QuoteHeader row is found by claim id and display id, but the update then matches rows by
-    ''' CompCode and QuoteNo. Vehicle make is cut to 15 characters only on insert; model is cut to
-    ''' 15 in both cases.
+    ''' QuoteHeader row is found by claim id and display id, and the update matches it, and the
+    ''' address of the quote it holds, by the same ids. Vehicle make and model are cut to 15
+    ''' characters.
     ''' </summary>
     Private Sub processClaim(ByVal qclaim As Audatex.Claim, ByVal vehresponse As Audatex.Vehicle, ByVal claimId As String, ByVal dispId As String, ByVal CompCode As String, ByVal QuoteNo As Integer)
         Dim q_FirstName As String = ""
@@ -1550,17 +1552,17 @@ Public Class TelraVel
                       "DateAssessed=" & If(qclaim.bookingAppointmentDateTime.ToString IsNot Nothing, "#" & qclaim.bookingAppointmentDateTime & "#", "") & "," &
                       "ClaimId=?," &
                        "DisplayId=?" &
-                      " where COmpcode =? and QuoteNo=" & QuoteNo
-            ' The order must match the ? marks; CompCode appears twice, once in SET and once in
+                      " where ClaimId =? and DisplayId=?"
+            ' The order must match the ? marks; the ids appear twice, once in SET and once in
             ' WHERE.
             contValues = {CompCode, q_FirstName, findIncsoCode(qclaim.workProvider),
                           If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
-                          If(vehresponse.make IsNot Nothing, vehresponse.make, ""),
+                          If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                           If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
                           If(vehresponse.color IsNot Nothing, vehresponse.color, ""),
                           If(vehresponse.registration IsNot Nothing, vehresponse.registration, ""),
                           If(vehresponse.vin IsNot Nothing, vehresponse.vin, ""),
-                          claimId, dispId, CompCode}
+                          claimId, dispId, claimId, dispId}
 
             adSQl = "Update Address set " &
                     "CompCode =?," &
@@ -1569,12 +1571,13 @@ Public Class TelraVel
                     "MobPhoneNo=?," &
                     "Email=?," &
                     "AddrType='QUOTE'" &
-                    " where COmpcode =? and QuoteNo=" & QuoteNo
+                    " where exists (select * from QuoteHeader where ClaimId =? and DisplayId=?" &
+                    " and QuoteHeader.CompCode = Address.CompCode and QuoteHeader.QuoteNo = Address.QuoteNo)"
             adValues = {CompCode,
                         If(qclaim.mainContact.phone IsNot Nothing, qclaim.mainContact.phone, ""),
                         If(qclaim.mainContact.mobile IsNot Nothing, qclaim.mainContact.mobile, ""),
                         If(qclaim.mainContact.email IsNot Nothing, qclaim.mainContact.email, ""),
-                        CompCode}
+                        claimId, dispId}
         Else
             contSQL = "Insert into QuoteHeader (CompCode, QuoteNo, CustName, InsCoCode, ClaimNo, VehMake, VehModel, VehColour, Rego, ChassisNo, Odometr, " &
                       "InsuranceExcess, DateAssessed, ClaimId, DisplayId)" &
@@ -1600,10 +1603,11 @@ Public Class TelraVel
                         If(qclaim.mainContact.email IsNot Nothing, qclaim.mainContact.email, "")}
         End If
         ' The header and address writes are separate statements with no transaction, so a failure
-        ' in the second leaves the first in place. The claim XML is saved afterwards as
+        ' in the second leaves the first in place. The address goes first, while the header still
+        ' holds the quote it was stored under. The claim XML is saved afterwards as
         ' ValdeTia\C_<n>.xml.
-        executeSql(contSQL, _audadbLoc, contValues)
         executeSql(adSQl, _audadbLoc, adValues)
+        executeSql(contSQL, _audadbLoc, contValues)
         Try
             Dim FileName As String
             Dim writer As StreamWriter
@@ -1690,7 +1694,7 @@ Public Class TelraVel
     ''' </summary>
     Private Sub logValdeTiaCalcId(ByVal calcNo, ByVal claimId, ByVal dispId)
         Dim sqlAsgntUpdt As String = "Update Tasks  set calculationId=?, " _
-                             & "Updated=#" & Now & "# " _
+                             & "Updated=#" & Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# " _
                              & "where claimNumber= ? and displayName =?"
         executeSql(sqlAsgntUpdt, _audadbLoc, calcNo, claimId, dispId)
     End Sub
@@ -1784,7 +1788,8 @@ Public Class TelraVel
     ''' The three eq.mdb tables are read first; then auda.mdb's lines for the quote are cleared, and
     ''' the responses refill them. Sections go in a fixed order, and each is sent even if an earlier
     ''' one failed. The result joins the section codes, for example "L/PT/NP/NS/" when there are
-    ''' labours and paints but no parts or sublets.
+    ''' labours and paints but no parts or sublets. When no section failed, the quote is then
+    ''' committed with submitQuote.
     ''' </summary>
     Private Function sendAudaBridge(ByVal supFlag As Boolean) As String
         Dim Msg As String = String.Empty
@@ -1824,7 +1829,7 @@ Public Class TelraVel
             Msg = "NS/"
         End If
         FullMsg = FullMsg & Msg
-        If FullMsg = "SSS" Then
+        If Text.RegularExpressions.Regex.IsMatch(FullMsg, "^[NE]?L/[NE]?PT/[NE]?P/[NE]?S/$") Then
             Msg = submitQuote()
         End If
 
@@ -1876,9 +1881,7 @@ Public Class TelraVel
                 Using service As New Audatex.BMSService
                     resp = service.submitParts(req)
                     Msg = resp.serviceResponse.Message
-                    ' Success requires a non-null nonAudaNetParts in the response, even if AudaNet
-                    ' parts came back.
-                    If resp.serviceResponse.Severity = 0 AndAlso resp.nonAudaNetParts IsNot Nothing Then
+                    If resp.serviceResponse.Severity = 0 Then
                         If fillOutPaTable(resp) = 0 Then
                             Msg = "N"
                         Else
@@ -2062,7 +2065,7 @@ Public Class TelraVel
         Using service As New Audatex.BMSService
             resp = service.submitParts(req)
             Msg = resp.serviceResponse.Message
-            If resp.serviceResponse.Severity = 0 AndAlso resp.nonAudaNetParts IsNot Nothing Then
+            If resp.serviceResponse.Severity = 0 Then
                 logAudaxml(resp, "SendQR", 3)
                 If fillOutPaTable(resp) = 0 Then
                     Msg = "EP/"

@@ -37,11 +37,12 @@ Public Class TelraVelTests
 
     <Fact>
     Public Sub AClaimQuoteIsDownloadedOnceForEachCalculation()
+        _host.Locale = "en_AU.UTF-8"
         Assert.EndsWith("  5" & vbLf & "DownloadQuote u p CLM1 ABC1 ACME 42 False 1 4:" & vbLf & "  =" & vbLf,
                         Run("DownloadTasks", "u", "p", "ACME", "displayName=""ABC1""", "0", "+",
                             "DownloadQuote", "u", "p", "CLM1", "ABC1", "ACME", "42", "False", "1", "4", "+",
                             "DownloadQuote", "u", "p", "CLM1", "ABC1", "ACME", "42", "False", "1", "4"))
-        Assert.Equal("CALC7", CStr(_host.Query("auda", "SELECT calculationId FROM Tasks").Rows(0)(0)))
+        Assert.Equal("CALC7 " & Date.Today.ToString("yyyy-MM-dd"), CStr(_host.Query("auda", "SELECT calculationId || ' ' || date(Updated) FROM Tasks").Rows(0)(0)))
     End Sub
 
     <Fact>
@@ -59,7 +60,12 @@ Public Class TelraVelTests
         Assert.EndsWith("  L/PT/P/S/" & vbLf, Run("UploadQuote", "u", "p", "CLM1", "ABC3", "ACME", "42", "False", "2"))
         Assert.Contains("<labourDescription>Refit bumper</labourDescription>", Received("ABC3", "submitLabour"))
         Assert.Contains("<subletDescription>Alarm refit</subletDescription>", Received("ABC3", "submitSublets"))
+        Assert.Contains("<claimNumber>CLM1</claimNumber>", Received("ABC3", "submitQuote"))
         Assert.Equal(5, Lines().Length)
+
+        _host.Query("EQ", "DELETE FROM QuoteDetails WHERE AudaType = 'N'")
+        Assert.EndsWith("  S" & vbLf, Run("UploadQuote", "u", "p", "ABC1", "1", "ACME", "42", "False", "0"))
+        Assert.Equal({"PA 3 450.0"}, Lines())
     End Sub
 
     <Fact>
@@ -68,6 +74,11 @@ Public Class TelraVelTests
         Dim header = _host.Query("auda", "SELECT CustName, Rego, InsuranceExcess, DateAssessed FROM QuoteHeader WHERE QuoteNo = 42").Rows(0)
         Assert.Equal({"Jane Citizen", "ABC123", "500", "12/20/2026 09:30:00"}, header.ItemArray.Select(Function(v) Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)))
         Assert.Equal("jane@example.com", CStr(_host.Query("auda", "SELECT Email FROM Address WHERE AddrType = 'QUOTE'").Rows(0)(0)))
+
+        Assert.EndsWith("  Done" & vbLf, Run("DownloadValdeTiaClaim", "u", "p", "ACME", "43", "CLM1", "ABC1"))
+        Assert.Equal("43/43", CStr(_host.Query("auda", "SELECT (SELECT group_concat(QuoteNo) FROM QuoteHeader) || '/' || (SELECT group_concat(QuoteNo) FROM Address)").Rows(0)(0)))
+        IO.File.Delete(_portal.File("audatex", "vehicles", "ABC1.xml"))
+        Assert.EndsWith("  No vehicle ABC1" & vbLf, Run("DownloadValdeTiaClaim", "u", "p", "ACME", "44", "CLM1", "ABC1"))
 
         Assert.EndsWith("  No claim XYZ" & vbLf, Run("DownloadValdeTiaClaim", "u", "p", "ACME", "43", "CLM9", "XYZ"))
     End Sub

@@ -3,7 +3,8 @@
 // request number when the request gives no display name: tasks/<taskId>.xml (a task),
 // quotes/<name>.xml (a quote body), claims/<name>.xml and vehicles/<name>.xml, and attachments as
 // files/<name>/<attachmentId>.<extension>. Submitted lines are kept in received/<name>/<operation>.xml
-// and answered with the lines received; submitted files join the attachments.
+// and answered with the lines received (a list with none is left out), and so is a quote's final
+// submitQuote; submitted files join the attachments.
 using System;
 using System.IO;
 using System.Linq;
@@ -22,7 +23,7 @@ namespace Portals
             var name = Soap.Text(request, "displayName") ?? Soap.Text(request, "quoteRequestNumber");
             string File(string kind) => Path.Combine(folder, kind, name + ".xml");
             string Element(XmlElement parent, string local) =>
-                parent.ChildNodes.OfType<XmlElement>().Where(e => e.LocalName == local).Select(e => e.OuterXml).FirstOrDefault() ?? "";
+                parent.ChildNodes.OfType<XmlElement>().Where(e => e.LocalName == local && e.HasChildNodes).Select(e => e.OuterXml).FirstOrDefault() ?? "";
             string reply;
             if (name == null && operation != "getTaskList") { Refuse(context, request, "No quote request or display name"); return; }
             switch (operation)
@@ -36,7 +37,6 @@ namespace Portals
                     reply = "<taskList>" + string.Concat(tasks.Select(t => "<task>" + t + "</task>")) + "</taskList>";
                     break;
                 case "downloadQuote":
-                case "submitQuote":
                     if (!System.IO.File.Exists(File("quotes"))) { Refuse(context, request, "No quote " + name); return; }
                     reply = "<quoteBody>" + System.IO.File.ReadAllText(File("quotes")) + "</quoteBody>";
                     break;
@@ -65,7 +65,7 @@ namespace Portals
                     System.IO.File.WriteAllBytes(Path.Combine(files, newId + "." + Soap.Text(attachment, "fileExtension")), Convert.FromBase64String(Soap.Text(attachment, "attachment") ?? ""));
                     reply = "<attachment><attachmentId>" + newId + "</attachmentId></attachment>";
                     break;
-                default: // submitParts, submitLabour, submitPaint, submitSublets: the lines are kept and sent back
+                default: // submitParts, submitLabour, submitPaint, submitSublets, submitQuote: the lines are kept and sent back
                     var received = Directory.CreateDirectory(Path.Combine(folder, "received", name)).FullName;
                     System.IO.File.WriteAllText(Path.Combine(received, operation + ".xml"), request.OuterXml);
                     reply = string.Concat(new[] { "audaNetParts", "nonAudaNetParts", "labours", "paints", "sublets" }.Select(list => Element(request, list)));
