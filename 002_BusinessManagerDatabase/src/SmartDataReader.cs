@@ -20,7 +20,7 @@ namespace BusinessManagerDatabase
         {
             // Null dates are returned as this value, so callers must compare against it rather
             // than check for null.
-            _defaultDate = (DateTime)SqlDateTime.Null;
+            _defaultDate = (DateTime)SqlDateTime.MinValue;
             _reader = reader;
         }
         #endregion

@@ -83,6 +83,10 @@ namespace Taldetro.Tests
             Assert.Contains("GetSundryItems:\n  Version = 2\n", output);
             Assert.Contains("IsNewSundryItemsListAvailable 2:\n  False\n", output);
             Assert.Contains("GetVehicleSundryItems 1:\n  - Id = 5\n  - Price = 12.50\n", output);
+
+            // A sundry list with no items still comes with its version.
+            Serve("GetSundryItems.xml", "<version>4</version>");
+            Assert.Contains("GetSundryItems:\n  Version = 4\n", Run("GetSundryItems"));
         }
 
         [Fact]

@@ -21,10 +21,13 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             version = s.version;
 
-            sundryItemLIST = new SundryItem[s.sundryItemList.Length];
-            for(int r=0; r < s.sundryItemList.Length ; r++)
+            if (s.sundryItemList != null)
             {
-                sundryItemLIST[r] = new SundryItem(s.sundryItemList[r]);
+                sundryItemLIST = new SundryItem[s.sundryItemList.Length];
+                for(int r=0; r < s.sundryItemList.Length ; r++)
+                {
+                    sundryItemLIST[r] = new SundryItem(s.sundryItemList[r]);
+                }
             }
         }
 
