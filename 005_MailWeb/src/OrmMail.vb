@@ -31,17 +31,16 @@ Public Class OrmMail
         Return Path.Combine(parent, IIf(isInbox, "get", "send").ToString() + DateTime.Now.ToString("yyyyMMdd_HHmmss") + ".log")
     End Function
     ''' <summary>
-    ''' Returns the uniqueIdentifier from ackAcknowledgement when status is 0, otherwise the status
-    ''' number as text. Callers decide success from the length of this string.
+    ''' Returns the uniqueIdentifier from ackAcknowledgement when status is 0, otherwise an empty
+    ''' string (no acknowledgement, or an error status). Callers decide success from the length of
+    ''' this string.
     ''' </summary>
     Private Shared Function isAcknowledged(ByVal service As MailWeb.ORM.OrmService) As String
         Dim res As String = ""
         Dim tr As TransactionReport = service.getAcknowledgement()
-        If tr.transactionStatus = 0 Then
+        If tr IsNot Nothing AndAlso tr.transactionStatus = 0 Then
             Dim tr2 As TransactionReport = service.ackAcknowledgement(tr.uniqueIdentifier)
             res = tr2.uniqueIdentifier
-        Else
-            res = tr.transactionStatus
         End If
         Return res
     End Function
@@ -202,6 +201,8 @@ Public Class OrmMail
                     Case "Good"
                     Case "Bad"
                         Exit While
+                    Case Else
+                        Exit While
                 End Select
             End Try
 
@@ -270,9 +271,9 @@ Public Class OrmMail
                     Dim quoteNo As String = getQuoteNo(files)
                     If tr.transactionStatus = 0 Then
                         lastCmd = isAcknowledged(service)
-                        ' A result shorter than 49 characters counts as acknowledged, and the file
-                        ' moves to the sent folder.
-                        If Len(lastCmd) < 49 Then
+                        ' A result that is not empty and shorter than 49 characters counts as
+                        ' acknowledged, and the file moves to the sent folder.
+                        If lastCmd <> "" AndAlso Len(lastCmd) < 49 Then
                             ' File.Move throws if the destination exists, so an older copy in sent
                             ' is deleted first.
                             If File.Exists(Path.Combine(sentPath, Path.GetFileName(files))) Then File.Delete(Path.Combine(sentPath, Path.GetFileName(files)))
@@ -306,7 +307,7 @@ Public Class OrmMail
                         writer.WriteLine()
                         writer.Write(quoteNo & "   sendImage - " & tr.uniqueIdentifier)
                         lastCmd = isAcknowledged(service)
-                        If Len(lastCmd) < 50 Then
+                        If lastCmd <> "" AndAlso Len(lastCmd) < 50 Then
                             ' An acknowledged image's xml is deleted, not moved to sent.
                             File.Delete(files)
                             writer.Write(" " & quoteNo & "  Image acknowledged " & lastCmd)

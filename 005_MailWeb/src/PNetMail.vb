@@ -229,6 +229,7 @@ Public Class PNetMail
                         jpegImage.Save(Path.Combine(Me._path, Common.ReplaceInvalidFileNameChars(.FileName, "_"c)), ImageFormat.Jpeg)
                 End Select
             End With
+            jpegImage.Dispose()
             mstream.Close()
         Catch ex As System.Web.Services.Protocols.SoapException
             ' The fault is saved only when Common.InXml has content. It goes to the parent of
@@ -475,7 +476,7 @@ Public Class PNetMail
                 End If
                 If numberNode Is Nothing Then
                     msg = msg & System.Environment.NewLine & "Invalid number name: " & numberNodeName
-                ElseIf number <> "" Then
+                ElseIf number = "" Then
                     msg = msg & System.Environment.NewLine & "Invalid number: " & number
                 End If
                 ' This ArgumentException is caught below and rewrapped as a connection problem.
@@ -631,10 +632,13 @@ Public Class PNetMail
                     Common.SaveFault(Common.GetRootNode(), Nothing, branchpath)
                 End If
                 ' A SOAP fault on one file shows a message and moves on to the next file. Other
-                ' errors stop the loop. faultMsg throws if Common.InXml is not valid XML.
-                MsgBox("Unable to send mails. " & File & vbNewLine & PNetMail.faultMsg(Common.InXml))
+                ' errors stop the loop. With no captured reply the exception's own message is shown.
+                MsgBox("Unable to send mails. " & File & vbNewLine & If(String.IsNullOrEmpty(Common.InXml), ex.Message, PNetMail.faultMsg(Common.InXml)))
 
             Catch ex As Exception
+                If filereader IsNot Nothing Then
+                    filereader.Close()
+                End If
                 Throw New Exception("Connection problem - Unable to send mails." & vbCrLf & ex.Message, ex)
             End Try
         Next

@@ -99,20 +99,27 @@ Public Class MailWebTests
         Assert.Matches("^QML_Vehicle_A1B_[0-9.]+\.xml$", saved(1))
         Assert.Equal({9, 8, 7}, File.ReadAllBytes(_host.File("EQComms", "SYNOTIA", "Inbox", "images", "12_4.jpg")))
         Assert.Empty(Directory.GetFiles(_portal.File("orm", "xml", "")))
+
+        ' A message that cannot be read ends the fetch.
+        File.WriteAllText(_portal.File("orm", "xml", "d.xml"), "<QML_Quote>")
+        Assert.EndsWith("GetMails:" & vbLf & "  -1" & vbLf, Synotia("GetMails"))
     End Sub
 
     <Fact>
     Public Sub OrmSendMailNotesRefusedDocumentsAndKeepsImagesWithoutTheirPicture()
         File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Q_bad.xml"), "<QML_Quote>")
         File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Img_12_1.xml"), "<QML_ImageInfo/>")
-        File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Img_12_2.xml"), "<QML_ImageInfo/>")
+        File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Img_12_2.xml"), "<QML_ImageInfo><QuoteNo>12</QuoteNo></QML_ImageInfo>")
         File.WriteAllBytes(_host.File("images", "12_02.jpg"), {5})
+        File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Q_9.xml"), "<QML_Quote/>")
 
         Synotia("SendMail")
 
         Dim outbox = _host.File("EQComms", "SYNOTIA", "Outbox", "")
-        Assert.Equal({"Img_12_1.xml", "Q_bad.xml", "S_E.txt"}, Names(outbox, "*"))
+        Assert.Equal({"Img_12_1.xml", "Q_9.xml", "Q_bad.xml"}, Names(outbox, "*.xml"))
         Assert.Contains("Invalid XML", File.ReadAllText(Path.Combine(outbox, "S_E.txt")))
+        ' The quote that no acknowledgement followed stays, noted in an S_ file.
+        Assert.EndsWith("Q_9.xml", File.ReadAllText(Assert.Single(Directory.GetFiles(outbox, "S_*.txt"), Function(f) Not f.EndsWith("S_E.txt"))))
         Assert.Equal({5}, File.ReadAllBytes(Directory.GetFiles(_portal.File("orm", "received", ""), "*.jpg").Single()))
     End Sub
 End Class

@@ -45,18 +45,16 @@ Public Class OrmMail
     End Function
     ''' <summary>
     ''' Takes whatever acknowledgement is next in the queue, not one matched to the message just
-    ''' sent. Returns the identifier from the ack reply, or the status number as text when the
+    ''' sent. Returns the identifier from the ack reply, or an empty string when none came or the
     ''' status is not 0.
     ''' </summary>
     Private Shared Function isAcknowledged(service As OrmService) As String
         Dim result As String = ""
         Dim report As TransactionReport = service.getAcknowledgement
-        If report.transactionStatus = 0 Then
+        If report IsNot Nothing AndAlso report.transactionStatus = 0 Then
             Dim ack As TransactionReport = service.ackAcknowledgement(report.uniqueIdentifier)
             result = ack.uniqueIdentifier
 
-        Else
-            result = report.transactionStatus
         End If
         Return result
     End Function
@@ -208,6 +206,7 @@ Public Class OrmMail
                     If trep.transactionStatus > 0 Then
                         writer.WriteLine(Now & " " + report.uniqueIdentifier() & " GetXml: Can not send acknowledgement")
                         Dim sw As New StreamWriter(Path.Combine(inboxPath, toFileName("G_" + report.uniqueIdentifier + ".txt")))
+                        sw.Close()
                     End If
                 ElseIf report.transactionStatus = -1 Then
                     Exit While
@@ -222,7 +221,7 @@ Public Class OrmMail
                     Case Is = "Bad"
                         Exit While
                     Case Else
-
+                        Exit While
                 End Select
             End Try
         End While
@@ -287,9 +286,9 @@ Public Class OrmMail
                     If report.transactionStatus = 0 Then
                         ack = isAcknowledged(service)
                         ' The file moves to the sent folder only when the acknowledgement text is
-                        ' shorter than 49 characters. Otherwise it stays in the outbox for the
-                        ' next run, and an S_ file holding its path is written.
-                        If Len(ack) < 49 Then
+                        ' not empty and shorter than 49 characters. Otherwise it stays in the
+                        ' outbox for the next run, and an S_ file holding its path is written.
+                        If ack <> "" AndAlso Len(ack) < 49 Then
                             ' File.Move throws if the target exists, so an earlier copy in the
                             ' sent folder is deleted first.
                             If File.Exists(Path.Combine(sentPath, Path.GetFileName(listItem))) Then
@@ -329,7 +328,7 @@ Public Class OrmMail
                             writer.Write(qno & "   sendImage - " & report.uniqueIdentifier)
                             ack = isAcknowledged(service)
                             ' Image loop checks against 50, where the quote loop uses 49.
-                            If Len(ack) < 50 Then
+                            If ack <> "" AndAlso Len(ack) < 50 Then
                                 ' Only the descriptor is deleted; the jpg in the quote's images
                                 ' folder stays.
                                 File.Delete(listItem)

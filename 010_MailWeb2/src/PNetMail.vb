@@ -205,6 +205,7 @@ Public Class PNetMail
         Case PNET.ImageType.JPEG
           bm.Save(System.IO.Path.Combine(_path, img.FileName), Imaging.ImageFormat.Jpeg)
       End Select
+      bm.Dispose()
       mstr.Close()
     Catch ex As Web.Services.Protocols.SoapException
       ' When response XML exists, the fault is saved to the parent of the download folder, with
@@ -409,7 +410,7 @@ Public Class PNetMail
         If xml3 Is Nothing Then msg &= Environment.NewLine & "Invalid node name: " & requestNodeName
         If xml2 Is Nothing Then
           msg = msg & Environment.NewLine & "Invalid number name: " & numberNodeName
-        ElseIf number <> "" Then
+        ElseIf number = "" Then
           msg = msg & Environment.NewLine & "Invalid number: " & number
         End If
         Throw New ArgumentException(msg)
@@ -557,9 +558,10 @@ Public Class PNetMail
           Common.SaveFault(Common.GetRootNode(), Nothing, destination)
         End If
         ' A SOAP fault on one file shows a message and moves on to the next file. Any other
-        ' exception ends the whole loop.
-        MsgBox("Unable to send mails. " & fileName & vbCrLf & faultMsg(Common.InXml))
+        ' exception ends the whole loop. With no captured reply the exception's own message is shown.
+        MsgBox("Unable to send mails. " & fileName & vbCrLf & If(String.IsNullOrEmpty(Common.InXml), ex.Message, faultMsg(Common.InXml)))
       Catch ex As Exception
+        If sr IsNot Nothing Then sr.Close()
         Throw New Exception("Connection problem - Unable to send mails." & vbCrLf & ex.Message, ex)
       End Try
 

@@ -54,16 +54,14 @@ Public Class OrmMail
     End Function
     ''' <summary>
     ''' Returns the identifier from ackAcknowledgement when the fetched report has status 0.
-    ''' Otherwise it returns the status number as text.
+    ''' Otherwise, or when none came, it returns an empty string.
     ''' </summary>
     Private Shared Function isAcknowledged(service As ORM.OrmService) As String
         Dim acknowledged As String = ""
         Dim transactionReport As TransactionReport = service.getAcknowledgement()
-        If transactionReport.transactionStatus = 0 Then
+        If transactionReport IsNot Nothing AndAlso transactionReport.transactionStatus = 0 Then
             Dim tr2 As TransactionReport = service.ackAcknowledgement(transactionReport.uniqueIdentifier)
             acknowledged = tr2.uniqueIdentifier
-        Else
-            acknowledged = CStr(transactionReport.transactionStatus)
         End If
         Return acknowledged
     End Function
@@ -218,6 +216,7 @@ Public Class OrmMail
                     If (trAck.transactionStatus > 0) Then
                         writer.WriteLine(Now() & " " & tr.uniqueIdentifier & " GetXml: Can not send acknowledgement")
                         Dim sw As StreamWriter = New StreamWriter(getPathInFolder(inboxPath, "G_" & tr.uniqueIdentifier + ".txt"))
+                        sw.Close()
                     End If
                 Else
                     If (tr.transactionStatus = -1) Then
@@ -231,6 +230,7 @@ Public Class OrmMail
                 Select Case ex.Message
                     Case "Good" : Continue While
                     Case "Bad" : Exit While
+                    Case Else : Exit While
                 End Select
             End Try
         End While
@@ -307,7 +307,7 @@ Public Class OrmMail
                     Dim QuoteNo As String = getQuoteNo(filePath)
                     If tr.transactionStatus = 0 Then 'It worked
                         acknowledged = isAcknowledged(service)
-                        If Len(acknowledged) < 49 Then
+                        If acknowledged <> "" AndAlso Len(acknowledged) < 49 Then
                             ' File.Move throws if the target exists, so an older copy in "sent" is
                             ' removed first. The "sent" folder sits beside the outbox.
                             If File.Exists(Path.Combine(sentPath, Path.GetFileName(filePath))) Then
@@ -349,7 +349,7 @@ Public Class OrmMail
                             writerxml.WriteLine()
                             writerxml.Write(QuoteNo + "   sendImage" + " - " + tr.uniqueIdentifier)
                             acknowledged = isAcknowledged(service)
-                            If Len(acknowledged) < 50 Then
+                            If acknowledged <> "" AndAlso Len(acknowledged) < 50 Then
                                 File.Delete(filePath)
                                 writerxml.Write(" " + QuoteNo + "  Image acknowledged " + acknowledged)
                             ElseIf (acknowledged <> "") Then

@@ -228,6 +228,7 @@ Public Class PNetMail
                 Case PNET.ImageType.JPEG
                     bm.Save(IO.Path.Combine(_path, fName), ImageFormat.Jpeg)
             End Select
+            bm.Dispose()
 
             imageStream.Close()
         Catch e As Web.Services.Protocols.SoapException
@@ -437,7 +438,7 @@ Public Class PNetMail
                 If numberNode Is Nothing Then
                     errMsg &= Environment.NewLine & "Invalid number name: " & numberName
                 Else
-                    If nb <> "" Then errMsg &= Environment.NewLine & "Invalid number: " & nb
+                    If nb = "" Then errMsg &= Environment.NewLine & "Invalid number: " & nb
                 End If
                 Throw New ArgumentException(errMsg)
             End If
@@ -515,7 +516,7 @@ Public Class PNetMail
                 ' request objects here carry little more than the credential.
                 Common.OutXml = sr.ReadToEnd
                 'First check if a invoice exists
-                If InStr(sf, "Inv") > 0 Then
+                If InStr(IO.Path.GetFileName(sf), "Inv") > 0 Then
                     Dim sendInv As New PNETInvoice.SubmitTaxInvoice
                     'Tax invoice soap message sent to the PNET
                     Dim respTaxI As New PNETInvoice.SubmitTaxInvoiceResponse
@@ -590,10 +591,13 @@ Public Class PNetMail
                     Common.SaveFault(Common.GetRootNode, Nothing, FP)
                 End If
                 ' A SOAP fault on one file shows a message box, and the loop goes on to the
-                ' next file. faultMsg throws if InXml is empty.
-                MsgBox("Unable to send mails. " & sf & vbNewLine & faultMsg(Common.InXml))
+                ' next file. With no captured reply the exception's own message is shown.
+                MsgBox("Unable to send mails. " & sf & vbNewLine & If(String.IsNullOrEmpty(Common.InXml), e.Message, faultMsg(Common.InXml)))
             Catch ex As Exception
                 ' Any other error stops the loop, and later files are left unsent.
+                If sr IsNot Nothing Then
+                    sr.Close()
+                End If
                 Throw New Exception("Connection problem - Unable to send mails." & vbNewLine & ex.Message, ex)
             End Try
         Next

@@ -60,4 +60,20 @@ Public Class MailWebAN2Tests
         Assert.Contains("No photo 55_2_9.jpg", fault)
         Assert.True(File.Exists(_portal.File("pnet", "mail", "M1_QREQ.xml")))
     End Sub
+
+    <Fact>
+    Public Sub OrmMailWithoutAcknowledgementStaysAndAMessageThatCannotBeReadEndsTheFetch()
+        ' A quote and an image that name no quote number get no acknowledgement.
+        File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Q_9.xml"), "<QML_Quote/>")
+        File.WriteAllText(_host.File("EQComms", "SYNOTIA", "Outbox", "Img_13_5.xml"), "<QML_ImageInfo/>")
+        File.WriteAllBytes(_host.File("Qdocs", "13", "images", "13_05.jpg"), {7})
+        File.WriteAllText(_portal.File("orm", "xml", "a.xml"), "<QML_Quote>")
+
+        Assert.EndsWith("GetMails:" & vbLf & "  -1" & vbLf & "SendMail:" & vbLf & "  (Nothing)" & vbLf,
+                        _host.Run("MailWebBMAN2.SYNOTIAService2", "SetCredentials", "u", "p", "+", "GetMails", "+", "SendMail"))
+
+        Dim outbox = _host.File("EQComms", "SYNOTIA", "Outbox", "")
+        Assert.Equal({"Img_13_5.xml", "Q_9.xml"}, Directory.GetFiles(outbox, "S_*.txt").Select(Function(f) Path.GetFileName(File.ReadAllText(f))).OrderBy(Function(n) n))
+        Assert.Equal(2, Directory.GetFiles(outbox, "*.xml").Length)
+    End Sub
 End Class

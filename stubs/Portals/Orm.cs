@@ -1,7 +1,8 @@
 // Stand-in for the ORM service behind SYNOTIA (SOAP RPC/encoded). Its folder holds what it serves:
 // xml/<name>.xml messages for getXML, images/<name>.jpg with <name>.xml for getImage, and
 // acks/<name>.txt for getAcknowledgement, each removed when acknowledged by its name. What it
-// receives is kept in received/ under a new identifier, and each receipt queues an acknowledgement.
+// receives is kept in received/ under a new identifier, and each receipt that names its quote
+// (QuoteNo) queues an acknowledgement: the insurer takes up no other.
 // Like the real service it asks for HTTP Basic credentials.
 using System;
 using System.IO;
@@ -60,13 +61,15 @@ namespace Portals
                         break;
                     default: // sendXML, sendImage
                         var xml = Soap.Text(request, "xml");
-                        try { new XmlDocument().LoadXml(xml); }
+                        var message = new XmlDocument();
+                        try { message.LoadXml(xml); }
                         catch (XmlException e) { reply = Report("", 1, "Invalid XML: " + e.Message); break; }
                         var received = Guid.NewGuid().ToString("N");
                         var target = Directory.CreateDirectory(Path.Combine(folder, "received")).FullName;
                         File.WriteAllText(Path.Combine(target, received + ".xml"), xml);
                         if (operation == "sendImage") File.WriteAllBytes(Path.Combine(target, received + ".jpg"), Convert.FromBase64String(Soap.Text(request, "image")));
-                        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(folder, "acks")).FullName, received + ".txt"), operation);
+                        if (message.SelectSingleNode("//*[local-name()='QuoteNo']") != null)
+                            File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(folder, "acks")).FullName, received + ".txt"), operation);
                         reply = Report(received, 0);
                         break;
                 }
