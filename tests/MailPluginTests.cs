@@ -47,6 +47,14 @@ namespace Backend.Tests
             Saved(inbox, MailFile("M2", "77", "QTDL"));
             Assert.Equal(new byte[] { 0xFF, 0xD8 }, File.ReadAllBytes(Path.Combine(inbox, "55_1_7.jpg")).Take(2));
             Assert.Empty(Directory.GetFiles(Path.Combine(portal.Data, "pnet", "mail")));
+
+            // With skipDelete set in the host's config, a fetched mail stays on the portal.
+            File.WriteAllText(portal.File("pnet", "mail", "M3_QTDL.xml"), "<pnetQuoteNumber>78</pnetQuoteNumber>");
+            var config = host.File("Host.exe.config");
+            File.WriteAllText(config, File.ReadAllText(config).Replace("</configuration>", "<appSettings><add key=\"skipDelete\" value=\"true\" /></appSettings></configuration>"));
+            Assert.EndsWith("GetMails:\n  1\n", host.Run(Evbera, "SetCredentials", "user", "pw", "+", "GetMails"));
+            Saved(inbox, MailFile("M3", "78", "QTDL"));
+            Assert.True(File.Exists(portal.File("pnet", "mail", "M3_QTDL.xml")));
         }
 
         static string Saved(string folder, string pattern) =>

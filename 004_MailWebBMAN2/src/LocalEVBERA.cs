@@ -10,8 +10,8 @@ namespace MailWebBMAN2
         internal LocalEVBERA() : base(ServiceType.EVBERA, new MailWeb.MyPolicy().RemoteCertificateValidationCallback) { }
 
         /// <summary>
-        /// Downloads each message and then deletes it from the server, so a failed download keeps
-        /// the message for the next run.
+        /// Downloads each message and then deletes it from the server, unless skipDelete is set, so
+        /// a failed download keeps the message for the next run.
         /// </summary>
         protected override int customGetMails()
         {
@@ -22,7 +22,8 @@ namespace MailWebBMAN2
                 try
                 {
                     email.Download(inboxPath);
-                    email.Delete();
+                    if (!skipDelete)
+                        email.Delete();
                 }
                 catch (Exception ex)
                 {

@@ -25,9 +25,10 @@ namespace MailWebBMAN
                 try
                 {
                     // Delete runs only after Download succeeds, so a failed download leaves the
-                    // mail on the server for a later run.
+                    // mail on the server for a later run; with skipDelete set none is deleted.
                     mail.Download(this.inboxPath);
-                    mail.Delete();
+                    if (!skipDelete)
+                        mail.Delete();
                 }
                 catch (Exception ex)
                 {

@@ -16,8 +16,9 @@ internal partial class LocalEVBERA : LocalBase
             {
                 nmail.Download(inboxPath);
                 // Deletes only after Download succeeds, so a message that failed to save stays on
-                // the server for the next run.
-                nmail.Delete();
+                // the server for the next run; with skipDelete set none is deleted.
+                if (!skipDelete)
+                    nmail.Delete();
             }
             catch (Exception e)
             {

@@ -10,13 +10,14 @@ namespace MailWebBM
 		{
 			PNetMail[] messages = PNetMail.GetMailList( ( Credential )credentials, inboxPath );
 			// Each message is downloaded before it is deleted, so a failed download never removes
-			// the message from the portal.
+			// the message from the portal; with skipDelete set it is not deleted at all.
 			foreach ( PNetMail msg in messages )
 			{
 				try
 				{
 					msg.Download( inboxPath );
-					msg.Delete();
+					if ( !skipDelete )
+						msg.Delete();
 				}
 				catch ( Exception ex )
 				{
