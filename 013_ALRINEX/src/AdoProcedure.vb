@@ -93,6 +93,7 @@ Public Module CommonProc
             ' GetUpdateCommand throws unless the query returns a primary key or unique column;
             ' True names the parameters after the columns.
             adp.UpdateCommand = bldr.GetUpdateCommand(True)
+            adp.Fill(ds)
 
         End Using
         Return ds

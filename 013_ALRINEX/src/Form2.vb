@@ -96,10 +96,11 @@ Public Class Form2
         Select_Statement += select_statement1
         ' no date filtering if there is no DTFrom
         If DTFrom.Value.ToOADate > 36528 Then
-            ' Bounds are widened by one day and compared strictly as day numbers. For example,
-            ' From = 45000 gives Trandate > 44999, so rows on the From day are kept.
-            Dim DTF As Long = DTFrom.Value.ToOADate - 1
-            Dim DTT As Long = DTTo.Value.ToOADate + 1
+            ' Bounds are widened by one day and compared strictly as day numbers, the time of day
+            ' dropped. For example, From = 45000 gives Trandate > 44999, so rows on the From day
+            ' are kept.
+            Dim DTF As Long = Int(DTFrom.Value.ToOADate) - 1
+            Dim DTT As Long = Int(DTTo.Value.ToOADate) + 1
             select_statement1 = " and Trandate > " & DTF & " and Trandate <" & DTT & " "
             Select_Statement += select_statement1
         End If
@@ -212,7 +213,7 @@ Public Class Form2
                 For i = 0 To DataAccess.RowCount() - 1
                     If DataAccess.Rows(i).Cells(0).Value = True Then
                         ChksinceReset += 1
-                        If ChksinceReset = 1 Then newdate = DTReset.Value
+                        If ChksinceReset = 1 Then newdate = DTReset.Value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
                         CheckrowSplit = i
                         checktext &= ",""" & DataAccess.Rows(i).Cells("Transtamp").Value & """"
                     End If

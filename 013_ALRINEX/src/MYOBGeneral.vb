@@ -1477,12 +1477,12 @@ Class MYOBGeneral
 
     ''' <summary>
     ''' Dates every export row with this stamp, so all lines of one document are marked together.
-    ''' Now() is turned into text using the current culture's date format inside the # delimiters.
+    ''' Now() is written month first inside the # delimiters, as the database reads it.
     ''' </summary>
     Private Sub setExportDate(ByVal nexttran As Object)
 
         Try
-            executeSql("Update Export set ExportDate= #" & Now() & "# where TranStamp='" & qOut(nexttran) & "'", dbName)
+            executeSql("Update Export set ExportDate= #" & Now().ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# where TranStamp='" & qOut(nexttran) & "'", dbName)
         Catch ex As Exception
             writeToLog(String.Format("setExportDate - {0}", ex.Message))
         End Try

@@ -148,8 +148,11 @@ Public Class MYOBGeneralTests
         Query("MYOBExport", "INSERT INTO Export (CardType, CardId, Seq, CardName, Trandescr, TranDate, Account, QuoteNo, InvNumber, Amount, ExportDate, TranStamp) VALUES " &
               "('C', 1, 1, 'Acme', 'Quote 42', '" & today & "', '4-1000', 42, 'INV42', 550, NULL, 'T1'), ('C', 1, 2, 'Acme', 'Quote 42', '" & today & "', '4-1000', 42, 'INV42', 220, NULL, 'T1'), " &
               "('C', 1, 1, 'Acme', 'Quote 43', '" & today & "', '4-1000', 43, 'INV43', 90, '" & today & "', 'T5'), ('S', 2, 1, 'Parts', 'Parts 42', '" & today & "', '5-1000', 42, 'PD-1', 495, NULL, 'T2'), " &
-              "('C', 1, 1, 'Acme', 'Quote 44', '" & today & "', '4-1000', 44, 'INV44', 30, NULL, 'T6');")
+              "('C', 1, 1, 'Acme', 'Quote 44', '" & today & "', '4-1000', 44, 'INV44', 30, NULL, 'T6'), " &
+              "('C', 1, 1, 'Acme', 'Quote 45', '" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & " 00:00:00', '4-1000', 45, 'INV45', 10, NULL, 'T7');")
         Using form As New Form2()
+            ' Up to today, whatever the time of day: tomorrow's row is not shown.
+            form.DTTo.Value = Date.Today.AddHours(15)
             form.Show()
             Dim shown = Function() form.DataAccess.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("TranStamp").Value)).ToArray()
             Assert.Equal({"T1", "T1", "T6"}, shown())
@@ -157,7 +160,11 @@ Public Class MYOBGeneralTests
             form.DataAccess.Rows(2).Cells(0).Value = True
             form.RBdate.Checked = True
             form.DTReset.Value = New Date(2026, 11, 20)
+            ' The date reaches the database whatever the machine's date format.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
             form.cmdRec.PerformClick()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             Assert.Equal({"2026-11-20"}, Values("MYOBExport", "SELECT strftime('%Y-%m-%d', TranDate) FROM Export WHERE TranStamp = 'T6'"))
 
             form.txtQno.Text = "43"

@@ -98,6 +98,12 @@ Namespace Global.System.Data.OleDb
                 Return adapter.Fill(table)
             End Using
         End Function
+
+        Public Function Fill(ByVal dataSet As DataSet) As Integer
+            Using adapter As New SqliteDataAdapter(SelectCommand.Prepare())
+                Return adapter.Fill(dataSet)
+            End Using
+        End Function
     End Class
 
     Public Class OleDbCommandBuilder
