@@ -160,7 +160,7 @@ namespace SendDatatoServer
         {
             try
             {
-                string url = $"{apiUrl}?authToken={key}";
+                string url = $"{apiUrl}?authToken={Uri.EscapeDataString(key)}";
                 HttpWebRequest request = (HttpWebRequest)WebRequest.Create(url);
 
                 request.ContentType = "application/json";
