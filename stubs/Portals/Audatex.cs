@@ -2,9 +2,9 @@
 // each file the inner XML of one element and named by the quote's display name, or its quote
 // request number when the request gives no display name: tasks/<taskId>.xml (a task),
 // quotes/<name>.xml (a quote body), claims/<name>.xml and vehicles/<name>.xml, and attachments as
-// files/<name>/<attachmentId>.<extension>. Submitted lines are kept in received/<name>/<operation>.xml
-// and answered with the lines received (a list with none is left out), and so is a quote's final
-// submitQuote; submitted files join the attachments.
+// files/<name>/<attachmentId>.<extension>. Submitted lines, and a quote's final submitQuote, are kept
+// in received/<name>/<operation>.xml and answered with the lines received (a list with none is left
+// out); submitted files join the attachments.
 using System;
 using System.IO;
 using System.Linq;
