@@ -37,41 +37,31 @@ namespace BusinessManagerDatabase
         /// </summary>
         public int GetInt32(string column)
         {
-            int value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0 : (int)_reader[column];
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0 : (int)_reader[column];
         }
 
         public short GetInt16(string column)
         {
             // Parses the text form, so a non-null value that is not a whole number in the short
             // range throws.
-            short value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? (short)0 : short.Parse(_reader[column].ToString());
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? (short)0 : short.Parse(_reader[column].ToString());
         }
 
         public float GetFloat(string column)
         {
             // The text is parsed under the current culture, so the decimal separator must match
             // the machine's settings.
-            float value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0.0F : float.Parse(_reader[column].ToString());
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0.0F : float.Parse(_reader[column].ToString());
         }
 
         public double GetDouble(string column)
         {
-            double value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0.0D : double.Parse(_reader[column].ToString());
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? 0.0D : double.Parse(_reader[column].ToString());
         }
 
         public Decimal GetDecimal(string column)
         {
-            Decimal value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? Decimal.Zero : decimal.Parse(_reader[column].ToString());
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? Decimal.Zero : decimal.Parse(_reader[column].ToString());
         }
 
         /// <summary>
@@ -79,24 +69,18 @@ namespace BusinessManagerDatabase
         /// </summary>
         public bool GetBoolean(string column)
         {
-            bool value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? false : (bool)_reader[column];
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? false : (bool)_reader[column];
         }
 
         public string GetString(string column)
         {
             // A null becomes an empty string, never null.
-            string value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? "" : _reader[column].ToString();
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? "" : _reader[column].ToString();
         }
 
         public DateTime GetDateTime(string column)
         {
-            DateTime value = _reader.IsDBNull(_reader.GetOrdinal(column)) ? _defaultDate : (DateTime)_reader[column];
-
-            return value;
+            return _reader.IsDBNull(_reader.GetOrdinal(column)) ? _defaultDate : (DateTime)_reader[column];
         }
 
         public bool Read()

@@ -20,11 +20,11 @@ namespace BusinessManagerDatabase.DataClass
 
             List<CompanyOpts> result = new List<CompanyOpts>();
 
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.Bpsystem))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.Bpsystem))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
-                    bmConnectionCommand.CommandText = string.Format("SELECT * from CompanyOpts");
+                    bmConnectionCommand.CommandText = "SELECT * from CompanyOpts";
                     using (OleDbDataReader bmDataReader = bmConnectionCommand.ExecuteReader())
                     {
                         var reader = new SmartDataReader(bmDataReader);
@@ -60,7 +60,7 @@ namespace BusinessManagerDatabase.DataClass
                             bmDataReader.Close();
                             // These explicit closes repeat what the using blocks already do on
                             // exit; calling them twice does no harm.
-                            bmConneciton.Close();
+                            bmConnection.Close();
                             bmConnectionCommand.Dispose();
 
                             return result;
@@ -68,7 +68,7 @@ namespace BusinessManagerDatabase.DataClass
                         else
                         {
                             bmDataReader.Close();
-                            bmConneciton.Close();
+                            bmConnection.Close();
                             bmConnectionCommand.Dispose();
 
                         }

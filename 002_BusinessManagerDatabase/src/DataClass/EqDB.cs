@@ -18,9 +18,9 @@ namespace BusinessManagerDatabase.DataClass
             string EndDate = "#" + endDate.Month.ToString() + "/" + endDate.Day.ToString() + "/" + endDate.Year.ToString() + "#";
 
             int result = 0;
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.EQ))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.EQ))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
                     // Count(*) always returns exactly one row, so the loop runs once and zero
                     // matches give 0.

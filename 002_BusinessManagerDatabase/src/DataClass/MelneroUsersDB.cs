@@ -20,12 +20,11 @@ namespace BusinessManagerDatabase.DataClass
         {
             List<CommsPartners> result = new List<CommsPartners>();
 
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.MelneroUser))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.MelneroUser))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
-                    // string.Format has no arguments here, so the text passes through unchanged.
-                    bmConnectionCommand.CommandText = string.Format("SELECT * from CommsPartners");
+                    bmConnectionCommand.CommandText = "SELECT * from CommsPartners";
                     using (OleDbDataReader bmDataReader = bmConnectionCommand.ExecuteReader())
                     {
                         var reader = new SmartDataReader(bmDataReader);
@@ -76,9 +75,9 @@ namespace BusinessManagerDatabase.DataClass
         /// </summary>
         public bool IsModuleEnable(Modules modules)
         {
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.MelneroUser))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.MelneroUser))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
                     // Get the result if the partner is enable in Melnero
                     bmConnectionCommand.CommandText = "Select "
@@ -109,9 +108,9 @@ namespace BusinessManagerDatabase.DataClass
         /// </summary>
         public void UpdateCommsPartner(string partner, CommsPartners data)
         {
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.MelneroUser))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.MelneroUser))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
 
                     // OLE DB binds parameters by position, not by name, so the Add calls must stay

@@ -18,9 +18,9 @@ namespace BusinessManagerDatabase.DataClass
             string EndDate = "#" + endDate.Month.ToString() + "/" + endDate.Day.ToString() + "/" + endDate.Year.ToString() + "#";
 
             int result = 0;
-            using (BusinessManagerConnection bmConneciton = new BusinessManagerConnection(DatabaseName.PO))
+            using (BusinessManagerConnection bmConnection = new BusinessManagerConnection(DatabaseName.PO))
             {
-                using (OleDbCommand bmConnectionCommand = bmConneciton.dbConnection.CreateCommand())
+                using (OleDbCommand bmConnectionCommand = bmConnection.dbConnection.CreateCommand())
                 {
                     // The end literal means midnight at the start of the end day, so orders later
                     // that day with a time part fall outside the range.

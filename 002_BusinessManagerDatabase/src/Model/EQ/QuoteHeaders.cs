@@ -75,11 +75,7 @@ namespace BusinessManagerDatabase.Model.EQ
         public string authStatus {get; set; }
         public string tpName {get; set; }
         public string tpSearchCode {get; set; }
-        /// <summary>
-        /// The misspelt name is kept as it stands, so any code that maps a column to this property
-        /// must use the same spelling.
-        /// </summary>
-        public bool quoteChnagedFlag {get; set; }
+        public bool quoteChangedFlag {get; set; }
         public bool exportedForConsolidation {get; set; }
         public bool calculateGst {get; set; }
         public string creditsEntered {get; set; }
