@@ -25,8 +25,7 @@ namespace SendDatatoServer
             try
             {
                 var preData = new PanelData();
-                var bmSettings = new CommsPartners();
-                var bmSetting = new CommsPartners();
+                var bmSettingsUpdate = new CommsPartners();
                 var bpSystemDB = new BpsystemDB();
 
                 var melneroUserDB = new MelneroUsersDB();
@@ -41,7 +40,7 @@ namespace SendDatatoServer
 
                 // A missing "bmsettings" partner leaves this null, so the next lookups throw and
                 // the method returns null.
-                bmSettings = melneroUserDB.GetData().Where(
+                var bmSettings = melneroUserDB.GetData().Where(
                      i =>
                          i.partner.ToLower() == "bmsettings"
                      )
@@ -71,8 +70,7 @@ namespace SendDatatoServer
                 preData.PoCount = poDb.GetPOCount(firstDayOfMonth, lastDayOfMonth);
                 // Expiry must be exactly "dd/MM/yyyy", e.g. "05/03/2025"; any other format throws
                 // and the whole send is abandoned.
-                var dateTime = string.IsNullOrEmpty(expiryDate) ? DateTime.MinValue : DateTime.ParseExact(expiryDate, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture);
-                preData.ExpiryDate = (!string.IsNullOrEmpty(expiryDate) && expiryDate != "") ? dateTime : DateTime.MinValue;
+                preData.ExpiryDate = string.IsNullOrEmpty(expiryDate) ? DateTime.MinValue : DateTime.ParseExact(expiryDate, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture);
                 preData.UserAgent = $"BusinessManager/{bmVersion}";
                 // The token URL is the server address followed by the stored username, and the
                 // stored password is sent as the authToken query value.
@@ -83,16 +81,16 @@ namespace SendDatatoServer
                 {
                     // Records the counts that could not be sent, with miscellaneous4 "False"
                     // marking the failed attempt.
-                    bmSetting.miscellaneous1 = preData.QuoteCount.ToString();
-                    bmSetting.miscellaneous2 = preData.PoCount.ToString();
-                    bmSetting.miscellaneous3 = preData.ExpiryDate.ToShortDateString();
+                    bmSettingsUpdate.miscellaneous1 = preData.QuoteCount.ToString();
+                    bmSettingsUpdate.miscellaneous2 = preData.PoCount.ToString();
+                    bmSettingsUpdate.miscellaneous3 = preData.ExpiryDate.ToShortDateString();
 
-                    bmSetting.miscellaneous4 = "False";
-                    bmSetting.miscellaneous5 = DateTime.Now.ToString();
-                    bmSetting.logFile = DateTime.Now.ToString() + "  - Internet Connection Failed";
+                    bmSettingsUpdate.miscellaneous4 = "False";
+                    bmSettingsUpdate.miscellaneous5 = DateTime.Now.ToString();
+                    bmSettingsUpdate.logFile = DateTime.Now.ToString() + "  - Internet Connection Failed";
                     // Written to a fresh record, so only the fields set here carry values, not the
                     // loaded settings.
-                    melneroUserDB.UpdateCommsPartner("BMSettings", bmSetting);
+                    melneroUserDB.UpdateCommsPartner("BMSettings", bmSettingsUpdate);
                     return null;
                 }
 
@@ -130,14 +128,14 @@ namespace SendDatatoServer
 
                     if (response.StatusCode == HttpStatusCode.OK)
                     {
-                        bmSetting.miscellaneous1 = preData.QuoteCount.ToString();
-                        bmSetting.miscellaneous2 = preData.PoCount.ToString();
-                        bmSetting.miscellaneous3 = preData.ExpiryDate.ToShortDateString();
+                        bmSettingsUpdate.miscellaneous1 = preData.QuoteCount.ToString();
+                        bmSettingsUpdate.miscellaneous2 = preData.PoCount.ToString();
+                        bmSettingsUpdate.miscellaneous3 = preData.ExpiryDate.ToShortDateString();
 
-                        bmSetting.miscellaneous4 = "True";
-                        bmSetting.miscellaneous5 = DateTime.Now.ToString();
-                        bmSetting.logFile = DateTime.Now.ToString() + "  - Data Send";
-                        melneroUserDB.UpdateCommsPartner("BMSettings", bmSetting);
+                        bmSettingsUpdate.miscellaneous4 = "True";
+                        bmSettingsUpdate.miscellaneous5 = DateTime.Now.ToString();
+                        bmSettingsUpdate.logFile = DateTime.Now.ToString() + "  - Data Send";
+                        melneroUserDB.UpdateCommsPartner("BMSettings", bmSettingsUpdate);
                         return preData;
                     }
                     return null;
@@ -145,9 +143,8 @@ namespace SendDatatoServer
 
                 return null;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                var error = ex.Message;
                 return null;
             }
         }
