@@ -1,7 +1,6 @@
 using System.Runtime.InteropServices;
 using MailWebAN2;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 namespace MailWebBMAN2
 {
     
@@ -22,7 +21,6 @@ namespace MailWebBMAN2
 
         public EVBERAService2()
         {
-            _base = null;
             // All work is delegated to this instance; its constructor builds the EVBERA Inbox and
             // Outbox folders.
             _base = new LocalEVBERA();

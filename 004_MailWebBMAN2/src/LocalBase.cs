@@ -3,8 +3,6 @@ using System.Configuration;
 using System.IO;
 using System.Net.Security;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 namespace MailWebBMAN2
 {
     /// <summary>
@@ -35,10 +33,8 @@ namespace MailWebBMAN2
             {
                 _basePath = Path.Combine(Application.StartupPath, "EQComms");
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
             }
 
             // A missing or unparsable skipDelete setting leaves the flag false.
@@ -63,10 +59,8 @@ namespace MailWebBMAN2
                 _outboxPath = getTypedFolder("Outbox");
                 _imagePath = Path.Combine(Application.StartupPath, "Qdocs");
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
             }
             
             // Sets a process-wide callback; the instance created last decides certificate

@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using MailWebAN2;
 
@@ -15,9 +14,8 @@ namespace MailWebBMAN2
         /// </summary>
         protected override int customGetMails()
         {
-            PNetMail[] emails = PNetMail.GetMailList(((PNET.Credential)(credentials)), inboxPath);
-            PNetMail[] _emailArray = emails;
-            foreach (PNetMail email in _emailArray)
+            PNetMail[] emails = PNetMail.GetMailList((PNET.Credential)credentials, inboxPath);
+            foreach (PNetMail email in emails)
             {
                 try
                 {
@@ -27,13 +25,10 @@ namespace MailWebBMAN2
                 }
                 catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(ex);
-                    Exception localException = ex;
                     // Only a "System is not currently available" inner error stops the loop; any
                     // other failure skips that message and the loop goes on.
-                    if ((localException.InnerException != null) && (localException.InnerException.Message.IndexOf("System is not currently available") > -1))
-                        throw localException;
-                    ProjectData.ClearProjectError();
+                    if ((ex.InnerException != null) && (ex.InnerException.Message.IndexOf("System is not currently available") > -1))
+                        throw ex;
                 }
             }
 
@@ -43,7 +38,7 @@ namespace MailWebBMAN2
 
         protected override void customSendMail()
         {
-            PNetMail.SendMail(((PNET.Credential)(credentials)), outboxPath, imagePath);
+            PNetMail.SendMail((PNET.Credential)credentials, outboxPath, imagePath);
         }
 
         /// <summary>

@@ -12,13 +12,12 @@ namespace MailWebBMAN2
         {
             // Returns the library's count as is; the cast only holds because getCredentials below
             // returns a NetworkCredential.
-            int count = OrmMail.GetMails(((NetworkCredential)(credentials)), inboxPath);
-            return count;
+            return OrmMail.GetMails((NetworkCredential)credentials, inboxPath);
         }
 
         protected override void customSendMail()
         {
-            OrmMail.SendMail(((NetworkCredential)(credentials)), outboxPath, imagePath);
+            OrmMail.SendMail((NetworkCredential)credentials, outboxPath, imagePath);
         }
 
         /// <summary>

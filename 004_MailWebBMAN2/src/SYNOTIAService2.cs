@@ -3,7 +3,6 @@ using System.Net;
 using System.Runtime.InteropServices;
 using MailWebAN2;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 namespace MailWebBMAN2
 {
     
@@ -28,7 +27,6 @@ namespace MailWebBMAN2
     
         public SYNOTIAService2()
         {
-            _base = null;
             // The LocalSYNOTIA constructor builds its Inbox and Outbox folders under a SYNOTIA
             // subfolder.
             _base = new LocalSYNOTIA();
