@@ -1,6 +1,5 @@
 namespace MailWebBMAN
 {
-    using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
     using Microsoft.VisualBasic;
 

@@ -1,12 +1,9 @@
 namespace MailWebBMAN
 {
-    using Microsoft.VisualBasic;
-    using Microsoft.VisualBasic.CompilerServices;
     using System;
     using System.Configuration;
     using System.IO;
     using System.Net.Security;
-    using System.Runtime.CompilerServices;
     using System.Windows.Forms;
 
     /// <summary>
@@ -28,10 +25,8 @@ namespace MailWebBMAN
                 // path when this stays empty.
                 LocalBase._basePath = Path.Combine(Application.StartupPath, "EQComms");
             }
-            catch (Exception exception1)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(exception1);
-                ProjectData.ClearProjectError();
             }
             // A missing or unparsable "skipDelete" setting leaves the value false.
             bool.TryParse(ConfigurationManager.AppSettings["skipDelete"], out _skipDelete);
@@ -110,10 +105,8 @@ namespace MailWebBMAN
                 // The images folder is only combined, not created.
                 _imagePath = Path.Combine(Application.StartupPath, "images");
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
             }
             // This is a process-wide setting, so every new connector replaces the callback for all
             // HTTPS calls in the process, including those of the other service.
@@ -202,7 +195,7 @@ namespace MailWebBMAN
         {
             // Each call replaces the previous credentials. The object's type comes from the
             // subclass.
-            _credn = RuntimeHelpers.GetObjectValue(this.getCredentials(userName, password));
+            _credn = this.getCredentials(userName, password);
         }
 
         /// <summary>

@@ -1,7 +1,6 @@
 namespace MailWebBMAN
 {
     using MailWebAN;
-    using Microsoft.VisualBasic.CompilerServices;
     using System;
 
     internal partial class LocalEVBERA : LocalBase
@@ -32,15 +31,12 @@ namespace MailWebBMAN
                 }
                 catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(ex);
-                    Exception exception = ex;
                     // Only an inner exception containing "System is not currently available" stops
                     // the loop. Any other failure skips just that mail and moves on.
-                    if ((exception.InnerException != null) && (exception.InnerException.Message.IndexOf("System is not currently available") > -1))
+                    if ((ex.InnerException != null) && (ex.InnerException.Message.IndexOf("System is not currently available") > -1))
                     {
-                        throw exception;
+                        throw ex;
                     }
-                    ProjectData.ClearProjectError();
                 }
             }
             return mailList.Length;

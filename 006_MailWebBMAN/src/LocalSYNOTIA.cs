@@ -1,7 +1,6 @@
 namespace MailWebBMAN
 {
     using MailWebAN;
-    using Microsoft.VisualBasic.CompilerServices;
     using System;
     using System.Net;
 
@@ -19,8 +18,7 @@ namespace MailWebBMAN
         {
             // The count comes straight from OrmMail; whether mail is removed from the server is
             // decided there.
-            int getMails = OrmMail.GetMails((NetworkCredential)base.credentials, this.inboxPath);
-            return getMails;
+            return OrmMail.GetMails((NetworkCredential)base.credentials, this.inboxPath);
         }
 
         /// <summary>

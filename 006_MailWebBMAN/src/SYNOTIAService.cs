@@ -2,7 +2,6 @@ namespace MailWebBMAN
 {
     using System.Runtime.InteropServices;
     using Microsoft.VisualBasic;
-    using System.Runtime.CompilerServices;
 
     /// <summary>
     /// The class, interface and events GUIDs must match the constants below. They differ from
