@@ -17,8 +17,6 @@ public class EVBERAService2 : EVBERAService2._EVBERAService2, IService2
 
     public EVBERAService2()
     {
-        _base = null;
-
         _base = new LocalEVBERA();
     }
 
@@ -55,9 +53,9 @@ public class EVBERAService2 : EVBERAService2._EVBERAService2, IService2
     /// <summary>
     /// Not on the COM interface, so clients that call through DispIds cannot reach it.
     /// </summary>
-    public string get_Path()
+    public string Path
     {
-        return _base.AppPath;
+        get { return _base.AppPath; }
     }
 
     [Guid("7513EAD7-8D0E-4B78-A38F-FFBCEA2AA456")]

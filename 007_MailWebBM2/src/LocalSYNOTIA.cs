@@ -1,6 +1,5 @@
 namespace MailWebBM2;
 using System.Net;
-using Microsoft.VisualBasic.CompilerServices;
 using MailWeb2;
 
 internal partial class LocalSYNOTIA : LocalBase
@@ -11,9 +10,7 @@ internal partial class LocalSYNOTIA : LocalBase
     {
         // The credentials must be the NetworkCredential built by getCredentials below. The count
         // is passed straight back to the COM client.
-        var n = OrmMail.GetMails((NetworkCredential)this.credentials, inboxPath);
-
-        return n;
+        return OrmMail.GetMails((NetworkCredential)this.credentials, inboxPath);
     }
 
     protected override void customSendMail()

@@ -30,8 +30,6 @@ public class SYNOTIAService2 : SYNOTIAService2._SYNOTIAService2, IService2
 
     public SYNOTIAService2()
     {
-        _base = null;
-
         // Creating the local object also replaces the process-wide certificate validation
         // callback; see the LocalBase constructor.
         _base = new LocalSYNOTIA();
@@ -66,9 +64,9 @@ public class SYNOTIAService2 : SYNOTIAService2._SYNOTIAService2, IService2
     /// <summary>
     /// Not on the COM interface, so clients that call through DispIds cannot reach it.
     /// </summary>
-    public string get_Path()
+    public string Path
     {
-        return _base.AppPath;
+        get { return _base.AppPath; }
     }
 
     [Guid("0757D7EC-7C6A-457B-822D-35E3D0465426")]
