@@ -20,7 +20,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		internal const string InterfaceId = "959A6835-4768-4cd5-89BE-7D408C2B86AA";
 		internal const string EventsId = "02E3954F-5DC1-4ad9-9167-354F0E82BCA3";
 
-		private Taldetro.CYRODOR.CYRODORWebService.CYRODOR mMTAWS;
+		private Taldetro.CYRODOR.CYRODORWebService.CYRODOR mCYRODORWS;
 		private string mComputerName;
 		private string mIPaddress;
 		
@@ -39,8 +39,8 @@ namespace Taldetro.CYRODOR.ActiveX
 		/// </summary>
 		public void Connect(string url, string inLogin, string inPsw)
 		{
-			mMTAWS = new Taldetro.CYRODOR.CYRODORWebService.CYRODOR();
-			mMTAWS.Url=url;
+			mCYRODORWS = new Taldetro.CYRODOR.CYRODORWebService.CYRODOR();
+			mCYRODORWS.Url=url;
 
 			// get user info from registry, if not available, we need to update it from the server, via Register method
 			// Read user info from Registry
@@ -87,7 +87,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		private void getUserInfoFromRegistry()
 		{
 			// Clear old keys
-			mMTAWS.RequestSoapContext.Security.Tokens.Clear();
+			mCYRODORWS.RequestSoapContext.Security.Tokens.Clear();
 
 			RegistryKey localKey;
 			localKey = Registry.LocalMachine;
@@ -108,7 +108,7 @@ namespace Taldetro.CYRODOR.ActiveX
 					{
 						// Instantiate the UserName token and add it to the SOAP context
 						UsernameToken userToken = new UsernameToken(userName, pwd,PasswordOption.SendPlainText);
-						mMTAWS.RequestSoapContext.Security.Tokens.Add(userToken);
+						mCYRODORWS.RequestSoapContext.Security.Tokens.Add(userToken);
 
 						// Call ValidateCYRODORAccess as soon as username/password token has been updated
 						ValidateCYRODORAccess();
@@ -124,7 +124,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-				Taldetro.CYRODOR.CYRODORWebService.MakeData[] listMake = mMTAWS.GetMakeList();
+				Taldetro.CYRODOR.CYRODORWebService.MakeData[] listMake = mCYRODORWS.GetMakeList();
                 MakeData[] result = null;
 
 				if (listMake != null)
@@ -159,7 +159,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-				Taldetro.CYRODOR.CYRODORWebService.ModelData[] listModel = mMTAWS.GetModelList(makeId, year);
+				Taldetro.CYRODOR.CYRODORWebService.ModelData[] listModel = mCYRODORWS.GetModelList(makeId, year);
                 ModelData[] result = null;
 
 				if (listModel != null)
@@ -191,7 +191,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-				return mMTAWS.GetYearList(makeId, modelId);
+				return mCYRODORWS.GetYearList(makeId, modelId);
 			}
 			catch(SoapException Ex)
 			{
@@ -209,7 +209,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-                Taldetro.CYRODOR.CYRODORWebService.ModelVariant[] listModelVariant = mMTAWS.GetModelVariantList(makeID, modelID, year);
+                Taldetro.CYRODOR.CYRODORWebService.ModelVariant[] listModelVariant = mCYRODORWS.GetModelVariantList(makeID, modelID, year);
                 ModelVariant[] result = null;
 
 				if (listModelVariant != null)
@@ -245,7 +245,7 @@ namespace Taldetro.CYRODOR.ActiveX
 			try
 			{
                 VehicleDescription result = null;
-                Taldetro.CYRODOR.CYRODORWebService.VehicleDescription listVehicleDescription = mMTAWS.GetVehicleDescription(NVIC);
+                Taldetro.CYRODOR.CYRODORWebService.VehicleDescription listVehicleDescription = mCYRODORWS.GetVehicleDescription(NVIC);
 
 				if (listVehicleDescription != null)
 				{
@@ -273,7 +273,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-				Taldetro.CYRODOR.CYRODORWebService.CrashList crashList = mMTAWS.GetCrashList();
+				Taldetro.CYRODOR.CYRODORWebService.CrashList crashList = mCYRODORWS.GetCrashList();
                 CrashList result = null;
 
 				if (crashList != null)
@@ -302,7 +302,7 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
 			try
 			{
-                Taldetro.CYRODOR.CYRODORWebService.OperationTime[] listOperationTime = mMTAWS.GetOperationTimeList(NVIC);
+                Taldetro.CYRODOR.CYRODORWebService.OperationTime[] listOperationTime = mCYRODORWS.GetOperationTimeList(NVIC);
                 OperationTime[] result = null;
 
 				if (listOperationTime != null)
@@ -337,7 +337,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.IsNewCrashListAvailable(clientCrashListVersion);
+                return mCYRODORWS.IsNewCrashListAvailable(clientCrashListVersion);
             }
             catch (SoapException Ex)
             {
@@ -358,7 +358,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                Taldetro.CYRODOR.CYRODORWebService.SundryItemList listSundry = mMTAWS.GetSundryItems();
+                Taldetro.CYRODOR.CYRODORWebService.SundryItemList listSundry = mCYRODORWS.GetSundryItems();
                 return new SundryItemList(listSundry);
             }
             catch(SoapException Ex)
@@ -380,7 +380,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                Taldetro.CYRODOR.CYRODORWebService.VehicleSundryItem[] listVehicleSundry = mMTAWS.GetVehicleSundryItems(variantId);
+                Taldetro.CYRODOR.CYRODORWebService.VehicleSundryItem[] listVehicleSundry = mCYRODORWS.GetVehicleSundryItems(variantId);
                 VehicleSundryItem[] result = null;
 
                 if (listVehicleSundry != null)
@@ -415,7 +415,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.IsNewSundryItemsListAvailable(clientSundryItemsListVersion);
+                return mCYRODORWS.IsNewSundryItemsListAvailable(clientSundryItemsListVersion);
             }
             catch(SoapException Ex)
             {
@@ -436,7 +436,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.GetRepair(inNbHours);
+                return mCYRODORWS.GetRepair(inNbHours);
             }
             catch(SoapException Ex)
             {
@@ -457,7 +457,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.GetPaintRate(inPaintCode);
+                return mCYRODORWS.GetPaintRate(inPaintCode);
             }
             catch(SoapException Ex)
             {
@@ -478,7 +478,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.GetPaintLoading(inNbHours);
+                return mCYRODORWS.GetPaintLoading(inNbHours);
             }
             catch(SoapException Ex)
             {
@@ -499,7 +499,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.GetPaintAdditional(inNbHours);
+                return mCYRODORWS.GetPaintAdditional(inNbHours);
             }
             catch(SoapException Ex)
             {
@@ -521,9 +521,9 @@ namespace Taldetro.CYRODOR.ActiveX
 		{
             UserRegistrationKey keyVal = new UserRegistrationKey();
 			// clear the old username/password token info as this is no longer applicable
-			mMTAWS.RequestSoapContext.Security.Tokens.Clear();
+			mCYRODORWS.RequestSoapContext.Security.Tokens.Clear();
 			UsernameToken userToken = new UsernameToken(mRegisterUsername, mRegisterPwd, PasswordOption.SendPlainText);
-			mMTAWS.RequestSoapContext.Security.Tokens.Add(userToken);
+			mCYRODORWS.RequestSoapContext.Security.Tokens.Add(userToken);
 
 			// Fill in the company record data
 			Taldetro.CYRODOR.CYRODORWebService.CompanyRecord companyReq = new Taldetro.CYRODOR.CYRODORWebService.CompanyRecord();
@@ -544,7 +544,7 @@ namespace Taldetro.CYRODOR.ActiveX
 			Taldetro.CYRODOR.CYRODORWebService.MachineInfo machineInfo = getMachineInfo();
 
 			// Perform the actual registration action against the server
-			Taldetro.CYRODOR.CYRODORWebService.UserRegistrationKey userRegKey = mMTAWS.registerUser(companyReq, machineInfo);
+			Taldetro.CYRODOR.CYRODORWebService.UserRegistrationKey userRegKey = mCYRODORWS.registerUser(companyReq, machineInfo);
 			// Hand back the login and password that the registration issued
 			keyVal.Login = userRegKey.login;
 			keyVal.Password = userRegKey.password;
@@ -573,7 +573,7 @@ namespace Taldetro.CYRODOR.ActiveX
         {
             try
             {
-                return mMTAWS.GetCYRODORJobID(inCYRODORJobID, inVariantID, inPartArray);
+                return mCYRODORWS.GetCYRODORJobID(inCYRODORJobID, inVariantID, inPartArray);
             }
             catch(SoapException Ex)
             {
@@ -597,7 +597,7 @@ namespace Taldetro.CYRODOR.ActiveX
             Taldetro.CYRODOR.CYRODORWebService.ValidateAccessResult result = new Taldetro.CYRODOR.CYRODORWebService.ValidateAccessResult();
 
             // Validate the username/password and machine rights against the server
-            result = mMTAWS.validateAccess(machineInfo);
+            result = mCYRODORWS.validateAccess(machineInfo);
 
             // if there is a message, it should be displayed
             if (result.serverMessage != null)
