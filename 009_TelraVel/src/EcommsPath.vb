@@ -18,7 +18,6 @@ Friend Class EcommsPath
 		' The trailing backslash lets callers append file names directly.
 		_inPath = di.FullName & "\EQComms\EVBERA\Inbox\"
 		_outPath = di.FullName & "\EQComms\EVBERA\Outbox\"
-		di = Nothing
 	End Sub
 
 	Public Shared ReadOnly Property InboxPath() As String

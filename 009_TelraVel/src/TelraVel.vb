@@ -36,7 +36,7 @@ Public Class TelraVel
     ''' headers. Images go to a folder beside the parent of DataPath.
     ''' </summary>
     Private ReadOnly _eqdbLoc As String = Path.Combine(EcommsPath.DataPath, "eq.mdb")
-    Private ReadOnly _sorrdbLoc As String = Path.Combine(EcommsPath.DataPath, "melnerouser.mdb")
+    Private ReadOnly _melnerouserdbLoc As String = Path.Combine(EcommsPath.DataPath, "melnerouser.mdb")
     Private ReadOnly _audadbLoc As String = Path.Combine(EcommsPath.DataPath, "auda.mdb")
     Private ReadOnly _imageDir As String = Path.Combine(Directory.GetParent(EcommsPath.DataPath).FullName, "images")
 
@@ -122,7 +122,6 @@ Public Class TelraVel
                             msg = "="
                             Return msg
                         End If
-                    Else
                     End If
                     Dim noLines = fillInTable(response)
                     ' The log name uses the deltaFlag argument, not the status-adjusted
@@ -311,8 +310,7 @@ Public Class TelraVel
         Return msg
     End Function
     Public Function ImHere() As Object
-        Dim ii As String = "A"
-        Return ii
+        Return "A"
     End Function
 
     Public Function DownloadFiles(ByVal uid As String, ByVal pwd As String, ByVal requestNumber As String, ByVal requestVersionNumber As String, ByVal CompCode As String, ByVal QNo As Integer) As String
@@ -564,9 +562,8 @@ Public Class TelraVel
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & """" _
                                  & dbloc & """;"
-        Dim Conn As OleDb.OleDbConnection = con
-        Conn.Open()
-        Return Conn
+        con.Open()
+        Return con
     End Function
     Private Sub getLbr(ByVal lbr As Audatex.Labour, ByVal Qid As Integer, ByVal SeqNo As Integer)
         Dim itt = inLbtType(lbr.labourType)
@@ -737,7 +734,7 @@ Public Class TelraVel
                 End If
                 .quoteLineNumberSpecified = partLine > 0
                 .labourGroupSpecified = False
-                .labourType = outbtType(row.Item("Itemtype"))
+                .labourType = outLbtType(row.Item("Itemtype"))
                 .labourTypeSpecified = True
                 .labourDescription = row.Item("Description")
                 .labourAmount = row.Item("DollarsQuoted")
@@ -971,15 +968,13 @@ Public Class TelraVel
             Ptype = Audatex.PartType.ALTN
         ElseIf itemType = "NG" Then
             Ptype = Audatex.PartType.CAFT
-        Else
-
         End If
         Return Ptype
     End Function
 
 
     ''' <summary>
-    ''' OTH and any unlisted labour type become LAMS; outbtType maps LAMS and anything unknown back
+    ''' OTH and any unlisted labour type become LAMS; outLbtType maps LAMS and anything unknown back
     ''' to OTH.
     ''' </summary>
     Private Function inLbtType(ByVal lbr As Audatex.LabourType) As String
@@ -1000,7 +995,7 @@ Public Class TelraVel
         End If
     End Function
 
-    Private Function outbtType(ByVal lbr As String) As Audatex.LabourType
+    Private Function outLbtType(ByVal lbr As String) As Audatex.LabourType
         If lbr = "ME" Then
             Return Audatex.LabourType.MECH
         ElseIf lbr = "LAMS" Then
@@ -1433,7 +1428,7 @@ Public Class TelraVel
 
         Try
             'save this xml file for record
-            FileName = axNleName("tasks", "task")
+            FileName = valdeTiaFileName("tasks", "task")
             writer = New StreamWriter(FileName)
             Dim x As New System.Xml.Serialization.XmlSerializer(taskresponse.GetType)
             x.Serialize(writer, taskresponse)
@@ -1555,7 +1550,7 @@ Public Class TelraVel
                       " where ClaimId =? and DisplayId=?"
             ' The order must match the ? marks; the ids appear twice, once in SET and once in
             ' WHERE.
-            contValues = {CompCode, q_FirstName, findIncsoCode(qclaim.workProvider),
+            contValues = {CompCode, q_FirstName, findInsCoCode(qclaim.workProvider),
                           If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
                           If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                           If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
@@ -1586,7 +1581,7 @@ Public Class TelraVel
                                            & "?,?,'"
             contSQL = contSQL & vehresponse.odometer.ToString & "'," &
                                             qclaim.totalExcessAmount & "," & If(qclaim.bookingAppointmentDateTime.ToString IsNot Nothing, "#" & qclaim.bookingAppointmentDateTime & "#", "") & ",?,?)"
-            contValues = {CompCode, q_FirstName, findIncsoCode(qclaim.workProvider),
+            contValues = {CompCode, q_FirstName, findInsCoCode(qclaim.workProvider),
                           If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
                           If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                           If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
@@ -1611,7 +1606,7 @@ Public Class TelraVel
         Try
             Dim FileName As String
             Dim writer As StreamWriter
-            FileName = axNleName(QuoteNo.ToString, "C")
+            FileName = valdeTiaFileName(QuoteNo.ToString, "C")
             writer = New StreamWriter(FileName)
             Dim x As New System.Xml.Serialization.XmlSerializer(qclaim.GetType)
             x.Serialize(writer, qclaim)
@@ -1625,7 +1620,7 @@ Public Class TelraVel
         Try
             Dim FileName As String
             Dim writer As StreamWriter
-            FileName = axNleName(qNum, "V")
+            FileName = valdeTiaFileName(qNum, "V")
             writer = New StreamWriter(FileName)
             Dim x As New System.Xml.Serialization.XmlSerializer(qveh.GetType)
             x.Serialize(writer, qveh)
@@ -1638,7 +1633,7 @@ Public Class TelraVel
     ''' <summary>
     ''' Keeps at most the first 5 characters of the work provider; Nothing gives "".
     ''' </summary>
-    Private Function findIncsoCode(ByVal prov As String) As String
+    Private Function findInsCoCode(ByVal prov As String) As String
         Dim incCode As String = ""
         If prov IsNot Nothing Then
             If prov.Length > 5 Then
@@ -1672,7 +1667,7 @@ Public Class TelraVel
     ''' number of files already there plus one. Example: with 7 files present, a vehicle log becomes
     ''' V_8.xml.
     ''' </summary>
-    Private Function axNleName(ByVal claimref As String, ByVal s As String) As String
+    Private Function valdeTiaFileName(ByVal claimref As String, ByVal s As String) As String
         Dim FileName As String
         FileName = Path.Combine(EcommsPath.DataPath, "ValdeTia")
         If Not Directory.Exists(FileName) Then
