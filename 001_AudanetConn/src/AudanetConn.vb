@@ -9,7 +9,7 @@ Public Class AudanetConn
     Const _version As String = "DRAREBEX.DRAREBEXAccess.1"
 
     Private ReadOnly _eqdbLoc As String = Path.Combine(EcommsPath.DataPath, "eq.mdb")
-    Private ReadOnly _sorrdbLoc As String = Path.Combine(EcommsPath.DataPath, "melnerouser.mdb")
+    Private ReadOnly _melnerouserdbLoc As String = Path.Combine(EcommsPath.DataPath, "melnerouser.mdb")
     Private ReadOnly _audadbLoc As String = Path.Combine(EcommsPath.DataPath, "auda.mdb")
     Private AcompCode As String
     Private AQuoteNo As Integer
@@ -117,8 +117,8 @@ ext:
         AcompCode = CompCode 'save locally
         AQuoteNo = QNo
         Try
-            Dim tabPartsN = loadLabours()
-            Dim tabPartsA = loadPaints()
+            Dim tabLabours = loadLabours()
+            Dim tabPaints = loadPaints()
             Dim tabPartsYa = loadPartsA()
             Dim tabPartsYn = loadPartsN()
             Dim tabSubletsY = loadSublets(supFlag)
@@ -206,8 +206,7 @@ ext:
                     vehreq.Items = coll.ToArray
                     vehreq.ItemsElementName = ReqId.ToArray
                     Dim vehresponse As Audatex.getVehicleInfoResponse
-                    Dim oVehic As New Audatex.BMSService
-                    Try
+                    Using oVehic As New Audatex.BMSService
                         vehresponse = oVehic.getVehicleInfo(vehreq)
                         If vehresponse.serviceResponse.Severity = 0 Then
                             processClaim(claimResponse.claim, vehresponse.vehicle, claimId, dispId, CompCode, QuoteNo)
@@ -215,12 +214,7 @@ ext:
                         Else
                             extext = vehresponse.serviceResponse.Message
                         End If
-                    Finally
-                        If oVehic IsNot Nothing Then
-                            DirectCast(oVehic, IDisposable).Dispose()
-                        End If
-
-                    End Try
+                    End Using
 
                 End If
             End Using
@@ -257,17 +251,10 @@ ext:
             Dim tasklresponse As Audatex.getTaskListResponse
             Dim filelResponse As Audatex.getFileListResponse
 
-            Dim oServ As New Audatex.BMSService
-            Try
+            Using oServ As New Audatex.BMSService
                 tasklresponse = oServ.getTaskList(taskl)
                 filelResponse = oServ.getFileList(filel)
-
-            Finally
-                If oServ IsNot Nothing Then
-                    DirectCast(oServ, IDisposable).Dispose()
-                End If
-
-            End Try
+            End Using
 
             lstext = tasklresponse.serviceResponse.Message
             If tasklresponse.serviceResponse.Severity = 0 Then
@@ -282,8 +269,7 @@ ext:
     End Function
     'RUTINE TO CONFIRM REFERENCES
     Public Function ImHere()
-        Dim msgxx = "A"
-        Return msgxx
+        Return "A"
     End Function
 
     'USED TO READ AN ACCESS TABLE VIA SQL
@@ -731,7 +717,6 @@ ext:
             r = Audatex.PartType.ALTN
         ElseIf itemType = "NG" Then
             r = Audatex.PartType.CAFT
-        Else
         End If
         Return r
     End Function
@@ -950,7 +935,7 @@ ext:
         Dim busstat = String.Empty
         'THIS SAVES THE FILE
         Try
-            Dim taskfileName = axNleName("tasks", "task")
+            Dim taskfileName = valdeTiaFileName("tasks", "task")
             Dim fs As New StreamWriter(taskfileName)
             Dim xmlSer As New XmlSerializer(taskresponse.[GetType]())
             xmlSer.Serialize(fs, taskresponse)
@@ -1020,7 +1005,7 @@ ext:
                 & ",VehMake=?,VehModel=?,VehColour=?,Rego=?,ChassisNo=?" _
                 & ",Odometr=?,InsuranceExcess=?,DateAssessed=?" _
                 & ",ClaimId=?,DisplayId=? where ClaimId =? and DisplayId=?"
-            lvals = New Object() {CompCode, QuoteNo, custName, findIncsoCode(qclaim.workProvider),
+            lvals = New Object() {CompCode, QuoteNo, custName, findInsCoCode(qclaim.workProvider),
                 If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
                 If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                 If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
@@ -1044,7 +1029,7 @@ ext:
         Else
             lstat = "Insert into QuoteHeader (CompCode, QuoteNo, CustName, InsCoCode, ClaimNo, VehMake, VehModel, VehColour, Rego, ChassisNo, Odometr, InsuranceExcess, DateAssessed, ClaimId, DisplayId) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             lvals = New Object() {CompCode, QuoteNo, custName,
-                findIncsoCode(qclaim.workProvider),
+                findInsCoCode(qclaim.workProvider),
                 If(qclaim.claimNumber IsNot Nothing, qclaim.claimNumber, ""),
                 If(vehresponse.make IsNot Nothing, Left(vehresponse.make, 15), ""),
                 If(vehresponse.model IsNot Nothing, Left(vehresponse.model, 15), ""),
@@ -1067,7 +1052,7 @@ ext:
         executeSql(lstat, _audadbLoc, lvals)
         'ARCHIVE AS CLAIM FILE (for oppurtunity to pull up something by claim number etc )
         Try
-            Dim cfile = axNleName(QuoteNo.ToString, "C")
+            Dim cfile = valdeTiaFileName(QuoteNo.ToString, "C")
             Dim fs As New StreamWriter(cfile)
             Dim xmlSer As New XmlSerializer(qclaim.[GetType]())
             xmlSer.Serialize(fs, qclaim)
@@ -1081,7 +1066,7 @@ ext:
     Private Sub processVeh(qveh As Audatex.Vehicle, qNum As String)
         'ARCHIVE AS Vehicle FILE (for oppurtunity to pull up something by claim number etc )
         Try
-            Dim cfile = axNleName(qNum, "V")
+            Dim cfile = valdeTiaFileName(qNum, "V")
             Dim fs As New StreamWriter(cfile)
             Dim xmlSer As New XmlSerializer(qveh.[GetType]())
             xmlSer.Serialize(fs, qveh)
@@ -1091,10 +1076,10 @@ ext:
         End Try
     End Sub
 
-    Private Function findIncsoCode(prov As String) As String
-        findIncsoCode = ""
+    Private Function findInsCoCode(prov As String) As String
+        findInsCoCode = ""
         If prov IsNot Nothing Then
-            findIncsoCode = If(prov.Length > 5, Left(prov, 5), prov)
+            findInsCoCode = If(prov.Length > 5, Left(prov, 5), prov)
         End If
     End Function
 
@@ -1115,7 +1100,7 @@ ext:
     End Function
 
     'CREATES A FILENAME FOR ANXML OUTPUT
-    Private Function axNleName(claimref As String, s As String) As String
+    Private Function valdeTiaFileName(claimref As String, s As String) As String
         Dim xmldirloc = Path.Combine(EcommsPath.DataPath, "ValdeTia")
         If Not Directory.Exists(xmldirloc) Then System.IO.Directory.CreateDirectory(xmldirloc)
         Dim dir = My.Computer.FileSystem.GetFiles(xmldirloc)
