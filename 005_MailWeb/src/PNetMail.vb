@@ -529,14 +529,14 @@ Public Class PNetMail
             .messageId = Me.ID
         End With
         Dim out As deleteMailResponse = Me._service.deleteMail(req)
-        Dim face As XmlNode = Common.GetFaultNode(Common.GetRootNode())
-        If face IsNot Nothing Then
+        Dim fault As XmlNode = Common.GetFaultNode(Common.GetRootNode())
+        If fault IsNot Nothing Then
             Dim xml As String = String.Format("<{0}>{1}</{0}>", "messageID", Me.ID)
             Dim path As String = ""
             With New DirectoryInfo(Me._path)
                 path = .Parent.FullName
             End With
-            Common.SaveFault(face, xml, path)
+            Common.SaveFault(fault, xml, path)
         End If
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.Xml.Serialization
 
-' The third piece of the Quote4 reference: the enums, the messages that Reference.vb and
-' Reference.2.vb lack, and the completion delegates and event data of Quote4's ...Async calls.
+' The Quote4 reference's enums, the messages that Types.vb and Messages.vb lack, and the
+' completion delegates and event data of Quote4's ...Async calls.
 ' 011 compiles it too (QUOTE4_1), into its own namespace MailWebAN.PNET, for Quote4_1, where its
 ' messages take Quote4_1's namespace.
 #If Not QUOTE4_1 Then
