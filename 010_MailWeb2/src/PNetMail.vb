@@ -182,8 +182,8 @@ Public Class PNetMail
   End Function
   Private Sub loadImage(ByVal img As PNetMail.xmlImage)
 
-    Dim p1 As New PNET.getPhoto
-    With p1
+    Dim req As New PNET.getPhoto
+    With req
       .credential = _cred
       .quoteRequestNumber = img.Number
       .quoteRequestVersionNumber = img.Version
@@ -192,14 +192,14 @@ Public Class PNetMail
 
 
     Try
-      Dim res As PNET.getPhotoResponse = _service.getPhoto(p1)
+      Dim res As PNET.getPhotoResponse = _service.getPhoto(req)
       ' The image is read from the last response XML held by Common, not from res. It is
       ' base64-decoded, and only JPEG images are written to disk.
-      Dim xml As XmlNode = Common.GetRootNode
-      Dim xml2 As XmlNode = Common.GetNode(xml, "image")
-      Dim char_a As Char() = xml2.InnerText.ToCharArray
-      Dim byte_a As Byte() = Convert.FromBase64CharArray(char_a, 0, char_a.Length)
-      Dim mstr As New MemoryStream(byte_a)
+      Dim root As XmlNode = Common.GetRootNode
+      Dim imageNode As XmlNode = Common.GetNode(root, "image")
+      Dim b64char As Char() = imageNode.InnerText.ToCharArray
+      Dim imgInBytes As Byte() = Convert.FromBase64CharArray(b64char, 0, b64char.Length)
+      Dim mstr As New MemoryStream(imgInBytes)
       Dim bm As New Bitmap(mstr)
       Select Case (img.Type)
         Case PNET.ImageType.JPEG
@@ -217,7 +217,6 @@ Public Class PNetMail
         Dim destination As String = ""
         Dim parentDir As DirectoryInfo = New DirectoryInfo(_path).Parent
         destination = parentDir.FullName
-        parentDir = Nothing
         Common.SaveFault(Common.GetFaultNode(Common.GetRootNode), MessageBody, destination)
       End If
       ' Both handlers rethrow, so one failing image stops the remaining images of the same
@@ -366,12 +365,12 @@ Public Class PNetMail
     Try
       ' One Quote4 instance is shared by every PNetMail this call returns.
       Dim service As New Quote4()
-      Dim r1 As New PNET.getMails
-      With r1
+      Dim req As New PNET.getMails
+      With req
         .credential = credentials
       End With
-      Dim r2 As PNET.getMailsResponse = service.getMails(r1)
-      MyList = readMails(r2.mails, service, credentials)
+      Dim resp As PNET.getMailsResponse = service.getMails(req)
+      MyList = readMails(resp.mails, service, credentials)
 
     Catch ex As Web.Services.Protocols.SoapException
 
@@ -379,7 +378,6 @@ Public Class PNetMail
         Dim destination As String = ""
         Dim parentDir As DirectoryInfo = New DirectoryInfo(inPath).Parent
         destination = parentDir.FullName
-        parentDir = Nothing
         Common.SaveFault(Common.GetRootNode(), Nothing, destination)
       End If
       Throw New Exception("Unable to read mails." & vbCrLf & ex.Message, ex)
@@ -394,21 +392,21 @@ Public Class PNetMail
     Dim requestNodeName As String = Nothing
     Try
       makeRequest(numberNodeName, requestNodeName)
-      Dim xml As XmlNode = Common.GetRootNode
-      Dim xml2 As XmlNode = Common.GetNode(xml, numberNodeName)
-      Dim xml3 As XmlNode = Common.GetNode(xml, requestNodeName)
-      Dim number As String = "" : If Not xml2 Is Nothing Then number = xml2.InnerText
+      Dim root As XmlNode = Common.GetRootNode
+      Dim numberNode As XmlNode = Common.GetNode(root, numberNodeName)
+      Dim requestNode As XmlNode = Common.GetNode(root, requestNodeName)
+      Dim number As String = "" : If Not numberNode Is Nothing Then number = numberNode.InnerText
       Dim msg = "Unable to read message type: " & _type.ToString
       ' Both nodes must exist and the number must not be empty. For example, id M1, number Q9 and
-      ' type QREQ write M1_quoteQ9_QREQ.xml.
-      If Not xml2 Is Nothing AndAlso Not xml3 Is Nothing AndAlso xml2.InnerText <> "" Then
-        Dim p As String = IO.Path.Combine(_path, Common.ReplaceInvalidFileNameChars(_id, "_"c) & "_quote" & Common.ReplaceInvalidFileNameChars(number, "_"c) & "_" & _type.ToString & ".xml")
+      ' type QREQ write M1_quoteQ9_QREQ.root.
+      If Not numberNode Is Nothing AndAlso Not requestNode Is Nothing AndAlso numberNode.InnerText <> "" Then
+        Dim p As String = IO.Path.Combine(_path, Common.ReplaceInvalidFileNameChars(_id, "_"c) & "_quote" & Common.ReplaceInvalidFileNameChars(number, "_"c) & "_" & _type.ToString & ".root")
         Using sw As New StreamWriter(p)
-          sw.Write(xml3.OuterXml)
+          sw.Write(requestNode.OuterXml)
         End Using
       Else
-        If xml3 Is Nothing Then msg &= Environment.NewLine & "Invalid node name: " & requestNodeName
-        If xml2 Is Nothing Then
+        If requestNode Is Nothing Then msg &= Environment.NewLine & "Invalid node name: " & requestNodeName
+        If numberNode Is Nothing Then
           msg = msg & Environment.NewLine & "Invalid number name: " & numberNodeName
         ElseIf number = "" Then
           msg = msg & Environment.NewLine & "Invalid number: " & number
@@ -422,7 +420,7 @@ Public Class PNetMail
         Case PNET.MailType.QREQ
           ' The version node is required here. If it is missing, the error surfaces as a
           ' connection problem.
-          Dim xmlVerNum As XmlNode = Common.GetNode(xml, "quoteRequestVersionNumber")
+          Dim xmlVerNum As XmlNode = Common.GetNode(root, "quoteRequestVersionNumber")
           Dim xmlDoc As XmlDocument = Common.GetRootNodeDoc()
           Dim aImage As xmlImage() = readImages(xmlDoc, number, xmlVerNum.InnerText)
           For Each img As PNetMail.xmlImage In aImage
@@ -437,7 +435,6 @@ Public Class PNetMail
         Dim destination As String = ""
         Dim parentDir As DirectoryInfo = New DirectoryInfo(_path).Parent
         destination = parentDir.FullName
-        parentDir = Nothing
         Common.SaveFault(Common.GetFaultNode(Common.GetRootNode), reqStr, destination)
       Else
         Throw New Exception("Unable to retrieve message ID: " & _id.ToString & _
@@ -456,14 +453,13 @@ Public Class PNetMail
     req.messageId = _id
     Dim res As PNET.deleteMailResponse = _service.deleteMail(req)
     ' Delete detects a fault from the response XML, not from an exception.
-    Dim xml As XmlNode = Common.GetFaultNode(Common.GetRootNode)
-    If Not xml Is Nothing Then
+    Dim fault As XmlNode = Common.GetFaultNode(Common.GetRootNode)
+    If Not fault Is Nothing Then
       Dim reqStr As String = String.Format("<{0}>{1}</{0}>", "messageID", ID)
       Dim destination As String = ""
       Dim parentDir As DirectoryInfo = New DirectoryInfo(_path).Parent
       destination = parentDir.FullName
-      parentDir = Nothing
-      Common.SaveFault(xml, reqStr, destination)
+      Common.SaveFault(fault, reqStr, destination)
 
     End If
   End Sub
@@ -489,19 +485,19 @@ Public Class PNetMail
         ' the status markers.
         If InStr(fileName, "Inv") > 0 Then
 
-          Dim st As New PNETInvoice.SubmitTaxInvoice()
-          Dim sr2 As New PNETInvoice.SubmitTaxInvoiceResponse()
-          st.abn = 123
-          sr2 = tInvService.submitTaxInvoice(st)
-          Common.SaveInv(sr2, fileName, path)
+          Dim invReq As New PNETInvoice.SubmitTaxInvoice()
+          Dim invResp As New PNETInvoice.SubmitTaxInvoiceResponse()
+          invReq.abn = 123
+          invResp = tInvService.submitTaxInvoice(invReq)
+          Common.SaveInv(invResp, fileName, path)
 
         ElseIf sendStatus(fileName) > 0 Then
 
-          Dim r1 As New PNET.updateRepairStatus
-          Dim r2 As New PNET.updateRepairStatusResponse
+          Dim statusReq As New PNET.updateRepairStatus
+          Dim statusResp As New PNET.updateRepairStatusResponse
 
-          r1.credential = credentials
-          r2 = service.updateRepairStatus(r1)
+          statusReq.credential = credentials
+          statusResp = service.updateRepairStatus(statusReq)
         Else
           Dim req As New PNET.submitQuote
           req.credential = credentials
@@ -529,7 +525,6 @@ Public Class PNetMail
                     Dim destination As String = ""
                     Dim parentDir As DirectoryInfo = New DirectoryInfo(path).Parent
                     destination = parentDir.FullName
-                    parentDir = Nothing
                     Common.SaveFault(Common.GetRootNode(), Nothing, destination)
                     ' Cleared after saving, so a later InXml check does not see this photo's
                     ' fault. A photo fault does not stop the remaining photos.
@@ -554,7 +549,6 @@ Public Class PNetMail
           Dim destination As String = ""
           Dim parentDir As DirectoryInfo = New DirectoryInfo(path).Parent
           destination = parentDir.FullName
-          parentDir = Nothing
           Common.SaveFault(Common.GetRootNode(), Nothing, destination)
         End If
         ' A SOAP fault on one file shows a message and moves on to the next file. Any other
