@@ -203,15 +203,15 @@ Public Class PNetMail
     ''' exception.
     ''' </summary>
     Private Sub loadImage(img As xmlImage)
-        Dim loa As New PNET.getPhoto
-        With loa
+        Dim photoReq As New PNET.getPhoto
+        With photoReq
             .credential = _cred
             .quoteRequestNumber = img.Number
             .quoteRequestVersionNumber = img.Version
             .quoteRequestImageId = img.ImageId
         End With
         Try
-            Dim retI As PNET.getPhotoResponse = _service.getPhoto(loa)
+            Dim photoResp As PNET.getPhotoResponse = _service.getPhoto(photoReq)
             Dim reply = Common.GetRootNode
             Dim rImg As XmlNode = Common.GetNode(reply, "image")
             Dim imgchr As Char() = rImg.InnerText.ToCharArray
@@ -267,7 +267,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getQuoteRequest
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respA As PNET.getQuoteRequestResponse = _service.getQuoteRequest(rqst)
+                    Dim resp As PNET.getQuoteRequestResponse = _service.getQuoteRequest(rqst)
 
                     numberNodeName = "quoteRequestNumber"
                     requestNodeName = "getQuoteRequestResponse"
@@ -278,7 +278,7 @@ Public Class PNetMail
                         Dim lrqst As New PNET.getQuote
                         lrqst.credential = _cred
                         lrqst.messageId = _id
-                        Dim lrespA As PNET.getQuoteResponse = _service.getQuote(lrqst)
+                        Dim lresp As PNET.getQuoteResponse = _service.getQuote(lrqst)
 
                         numberNodeName = "quoteRequestNumber"
                         requestNodeName = "getQuoteResponse"
@@ -287,7 +287,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getAdjustedQuote
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respb As PNET.getAdjustedQuoteResponse = _service.getAdjustedQuote(rqst)
+                    Dim resp As PNET.getAdjustedQuoteResponse = _service.getAdjustedQuote(rqst)
 
                     numberNodeName = "quoteRequestNumber"
                     requestNodeName = "getAdjustedQuoteResponse"
@@ -295,7 +295,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getAuthorisedQuote
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respc As PNET.getAuthorisedQuoteResponse = _service.getAuthorisedQuote(rqst)
+                    Dim resp As PNET.getAuthorisedQuoteResponse = _service.getAuthorisedQuote(rqst)
 
                     numberNodeName = "quoteRequestNumber"
                     requestNodeName = "getAuthorisedQuoteResponse"
@@ -303,7 +303,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getAssmntResult
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respd As PNET.getAssmntResultResponse = _service.getAssmntResult(rqst)
+                    Dim resp As PNET.getAssmntResultResponse = _service.getAssmntResult(rqst)
 
                     requestNodeName = "getAssmntResultResponse"
                     ' Assessment results carry the original quote number rather than a quote
@@ -313,7 +313,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getReqForRevQte
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respe As PNET.getReqForRevQteResponse = _service.getReqForRevQte(rqst)
+                    Dim resp As PNET.getReqForRevQteResponse = _service.getReqForRevQte(rqst)
 
                     requestNodeName = "getReqForRevQteResponse"
                     numberNodeName = "quoteRequestNumber"
@@ -321,7 +321,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getQRCancellation
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respf As PNET.getQRCancellationResponse = _service.getQRCancellation(rqst)
+                    Dim resp As PNET.getQRCancellationResponse = _service.getQRCancellation(rqst)
 
                     requestNodeName = "getQRCancellationResponse"
                     numberNodeName = "quoteRequestNumber"
@@ -329,7 +329,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getQuoteDeletion
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respd As PNET.getQuoteDeletionResponse = _service.getQuoteDeletion(rqst)
+                    Dim resp As PNET.getQuoteDeletionResponse = _service.getQuoteDeletion(rqst)
 
                     numberNodeName = "pnetQuoteNumber"
                     requestNodeName = "getQuoteDeletionResponse"
@@ -337,7 +337,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getBackoutAssmnt
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim respd As PNET.getBackoutAssmntResponse = _service.getBackoutAssmnt(rqst)
+                    Dim resp As PNET.getBackoutAssmntResponse = _service.getBackoutAssmnt(rqst)
 
                     numberNodeName = "pnetQuoteRequestNumber"
                     requestNodeName = "getBackoutAssmntResponse"
@@ -345,7 +345,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getQuote
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim hh As PNET.getQuoteResponse = _service.getQuote(rqst)
+                    Dim resp As PNET.getQuoteResponse = _service.getQuote(rqst)
 
                     numberNodeName = "quoteRequestNumber"
                     requestNodeName = "getQuoteResponse"
@@ -353,7 +353,7 @@ Public Class PNetMail
                     Dim rqst As New PNET.getBackoutCancelledQR
                     rqst.credential = _cred
                     rqst.messageId = ID
-                    Dim hh As PNET.getBackoutCancelledQRResponse = _service.getBackoutCancelledQR(rqst)
+                    Dim resp As PNET.getBackoutCancelledQRResponse = _service.getBackoutCancelledQR(rqst)
 
                     numberNodeName = "pnetQuoteRequestNumber"
                     requestNodeName = "getBackoutCancelledQRResponse"
@@ -375,12 +375,12 @@ Public Class PNetMail
     Public Shared Function GetMailList(credentials As PNET.Credential, inPath As String) As PNetMail()
         Dim retMails(-1) As PNetMail
         Try
-            Dim t As New PNET.Quote4_1
+            Dim service As New PNET.Quote4_1
             Dim req As New PNET.getMails
             req.credential = credentials
 
-            Dim info As PNET.getMailsResponse = t.getMails(req)
-            retMails = readMails(info.mails, t, credentials)
+            Dim info As PNET.getMailsResponse = service.getMails(req)
+            retMails = readMails(info.mails, service, credentials)
 
         Catch e As Web.Services.Protocols.SoapException
             If Not String.IsNullOrEmpty(Common.InXml) Then
