@@ -13,8 +13,7 @@ Friend Class IniPath
     ''' </summary>
     Shared Sub New()
         _file = New IniFile("eq32.ini")
-        Dim str As String = _file.GetString("Application Defaults", "data directory", "")
-        _datapath = str
+        _datapath = _file.GetString("Application Defaults", "data directory", "")
     End Sub
 
 

@@ -509,7 +509,7 @@ Class MYOBGeneral
                 cust.IsIndividual & "','" &
                 IIf(cust.IsActive, "N", "C") & "','" &
                 If(cust.SellingDetails.TaxCode IsNot Nothing, findTaxCodeId(cust.SellingDetails.TaxCode.UID.ToString()), 0) & "','" &
-                qOut(nn(cust.SellingDetails.ABN)) & "'," &
+                qOut(notNull(cust.SellingDetails.ABN)) & "'," &
                 If(cust.SellingDetails.IncomeAccount IsNot Nothing, findAccountId(cust.SellingDetails.IncomeAccount.UID.ToString()), 0) & ",'" &
                 IIf(cust.SellingDetails.UseCustomerTaxCode, "Y", "N") & "','" &
                 cust.UID.ToString() & "' ,1)"
@@ -525,17 +525,17 @@ Class MYOBGeneral
                 cust.IsIndividual & "','" &
                 IIf(cust.IsActive, "N", "C") & "','" &
                 If(cust.SellingDetails.TaxCode IsNot Nothing, findTaxCodeId(cust.SellingDetails.TaxCode.UID.ToString()), 0) & "','" &
-                qOut(nn(cust.SellingDetails.ABN)) & "'," &
+                qOut(notNull(cust.SellingDetails.ABN)) & "'," &
                 If(cust.SellingDetails.IncomeAccount IsNot Nothing, findAccountId(cust.SellingDetails.IncomeAccount.UID.ToString()), 0) & ",'" &
-                qOut(nn(cust.Addresses(0).Street)) & "','" &
-                qOut(nn(cust.Addresses(0).City)) & "','" &
-                qOut(nn(cust.Addresses(0).State)) & "','" &
-                qOut(nn(cust.Addresses(0).PostCode)) & "','" &
-                qOut(nn(cust.Addresses(0).Phone1)) & "','" &
-                qOut(nn(cust.Addresses(0).Phone2)) & "','" &
-                qOut(nn(cust.Addresses(0).Phone3)) & "','" &
-                qOut(nn(cust.Addresses(0).Fax)) & "','" &
-                qOut(nn(cust.Addresses(0).Email)) & "','" &
+                qOut(notNull(cust.Addresses(0).Street)) & "','" &
+                qOut(notNull(cust.Addresses(0).City)) & "','" &
+                qOut(notNull(cust.Addresses(0).State)) & "','" &
+                qOut(notNull(cust.Addresses(0).PostCode)) & "','" &
+                qOut(notNull(cust.Addresses(0).Phone1)) & "','" &
+                qOut(notNull(cust.Addresses(0).Phone2)) & "','" &
+                qOut(notNull(cust.Addresses(0).Phone3)) & "','" &
+                qOut(notNull(cust.Addresses(0).Fax)) & "','" &
+                qOut(notNull(cust.Addresses(0).Email)) & "','" &
                 IIf(cust.SellingDetails.UseCustomerTaxCode, "Y", "N") & "','" &
                 cust.UID.ToString() & "' ,1)"
 
@@ -558,7 +558,7 @@ Class MYOBGeneral
                       "FirstName = '" & qOut(CStr(cust.FirstName)) & "', " &
                       "IsIndividual = '" & cust.IsIndividual & "', " &
                       "IsInactive = '" & IIf(cust.IsActive, "N", "C") & "', " &
-                      "ABN = '" & qOut(nn(cust.SellingDetails.ABN)) & "', " &
+                      "ABN = '" & qOut(notNull(cust.SellingDetails.ABN)) & "', " &
                       "TaxcodeID = " & If(cust.SellingDetails.TaxCode IsNot Nothing, findTaxCodeId(cust.SellingDetails.TaxCode.UID.ToString()), 0) & "," &
                       "AccountID = " & If(cust.SellingDetails.IncomeAccount IsNot Nothing, findAccountId(cust.SellingDetails.IncomeAccount.UID.ToString()), 0) & "," &
                       "UID = '" & cust.UID.ToString() & "'," &
@@ -574,18 +574,18 @@ Class MYOBGeneral
                       "FirstName = '" & qOut(CStr(cust.FirstName)) & "', " &
                       "IsIndividual = '" & cust.IsIndividual & "', " &
                       "IsInactive = '" & IIf(cust.IsActive, "N", "C") & "', " &
-                      "ABN = '" & qOut(nn(cust.SellingDetails.ABN)) & "', " &
+                      "ABN = '" & qOut(notNull(cust.SellingDetails.ABN)) & "', " &
                       "TaxcodeID = " & If(cust.SellingDetails.TaxCode IsNot Nothing, findTaxCodeId(cust.SellingDetails.TaxCode.UID.ToString()), 0) & "," &
                       "AccountID = " & If(cust.SellingDetails.IncomeAccount IsNot Nothing, findAccountId(cust.SellingDetails.IncomeAccount.UID.ToString()), 0) & "," &
-                      "Street= '" & qOut(nn(cust.Addresses(0).Street)) & "'," &
-                      "City = '" & qOut(nn(cust.Addresses(0).City)) & "'," &
-                      "State = '" & qOut(nn(cust.Addresses(0).State)) & "'," &
-                      "PostCode = '" & qOut(nn(cust.Addresses(0).PostCode)) & "'," &
-                      "Phone1 = '" & qOut(nn(cust.Addresses(0).Phone1)) & "'," &
-                      "Phone2 = '" & qOut(nn(cust.Addresses(0).Phone2)) & "'," &
-                      "Phone3 = '" & qOut(nn(cust.Addresses(0).Phone3)) & "'," &
-                      "Fax = '" & qOut(nn(cust.Addresses(0).Fax)) & "'," &
-                      "Email = '" & qOut(nn(cust.Addresses(0).Email)) & "'," &
+                      "Street= '" & qOut(notNull(cust.Addresses(0).Street)) & "'," &
+                      "City = '" & qOut(notNull(cust.Addresses(0).City)) & "'," &
+                      "State = '" & qOut(notNull(cust.Addresses(0).State)) & "'," &
+                      "PostCode = '" & qOut(notNull(cust.Addresses(0).PostCode)) & "'," &
+                      "Phone1 = '" & qOut(notNull(cust.Addresses(0).Phone1)) & "'," &
+                      "Phone2 = '" & qOut(notNull(cust.Addresses(0).Phone2)) & "'," &
+                      "Phone3 = '" & qOut(notNull(cust.Addresses(0).Phone3)) & "'," &
+                      "Fax = '" & qOut(notNull(cust.Addresses(0).Fax)) & "'," &
+                      "Email = '" & qOut(notNull(cust.Addresses(0).Email)) & "'," &
                       "UID = '" & cust.UID.ToString() & "'," &
                       "UseTaxCode = '" & IIf(cust.SellingDetails.UseCustomerTaxCode, "Y", "N") & "', " &
                       "Updated = 1 " & "where UID = '" & cust.UID.ToString() & "'"
@@ -603,13 +603,13 @@ Class MYOBGeneral
                 getId("Cards").ToString() & ",'" &
                                         qOut(suppl.RowVersion) & "','" &
                                         qOut(cardSupplName(suppl)) & "','" &
-                                        qOut(nn(CStr(suppl.CompanyName))) & "','" &
-                                        qOut(nn(CStr(suppl.LastName))) & "','" &
-                                        qOut(nn(CStr(suppl.FirstName))) & "','" &
+                                        qOut(notNull(CStr(suppl.CompanyName))) & "','" &
+                                        qOut(notNull(CStr(suppl.LastName))) & "','" &
+                                        qOut(notNull(CStr(suppl.FirstName))) & "','" &
                                         suppl.IsIndividual & "','" &
                                         IIf(suppl.IsActive, "N", "C") & "','" &
                                         If(suppl.BuyingDetails.TaxCode IsNot Nothing, findTaxCodeId(suppl.BuyingDetails.TaxCode.UID.ToString()), 0) & "','" &
-                                        qOut(nn(suppl.BuyingDetails.ABN)) & "'," &
+                                        qOut(notNull(suppl.BuyingDetails.ABN)) & "'," &
                                         If(suppl.BuyingDetails.ExpenseAccount IsNot Nothing, findAccountId(suppl.BuyingDetails.ExpenseAccount.UID.ToString()), 0) & ",'" &
                                         IIf(suppl.BuyingDetails.UseSupplierTaxCode, "Y", "N") & "','" & suppl.UID.ToString() & "' ,1)"
         Else
@@ -618,23 +618,23 @@ Class MYOBGeneral
                 getId("Cards").ToString() & ",'" &
                             qOut(suppl.RowVersion) & "','" &
                             qOut(CStr(cardSupplName(suppl))) & "','" &
-                            qOut(nn(CStr(suppl.CompanyName))) & "','" &
-                            qOut(nn(CStr(suppl.LastName))) & "','" &
-                            qOut(nn(CStr(suppl.FirstName))) & "','" &
+                            qOut(notNull(CStr(suppl.CompanyName))) & "','" &
+                            qOut(notNull(CStr(suppl.LastName))) & "','" &
+                            qOut(notNull(CStr(suppl.FirstName))) & "','" &
                             suppl.IsIndividual & "','" &
                             IIf(suppl.IsActive, "N", "C") & "','" &
                             If(suppl.BuyingDetails.TaxCode IsNot Nothing, findTaxCodeId(suppl.BuyingDetails.TaxCode.UID.ToString()), 0) & "','" &
-                            qOut(nn(suppl.BuyingDetails.ABN)) & "'," &
+                            qOut(notNull(suppl.BuyingDetails.ABN)) & "'," &
                             If(suppl.BuyingDetails.ExpenseAccount IsNot Nothing, findAccountId(suppl.BuyingDetails.ExpenseAccount.UID.ToString()), 0) & ",'" &
-                                qOut(nn(suppl.Addresses(0).Street)) & "','" &
-                                qOut(nn(suppl.Addresses(0).City)) & "','" &
-                                qOut(nn(suppl.Addresses(0).State)) & "','" &
-                                qOut(nn(suppl.Addresses(0).PostCode)) & "','" &
-                                qOut(nn(suppl.Addresses(0).Phone1)) & "','" &
-                                qOut(nn(suppl.Addresses(0).Phone2)) & "','" &
-                                qOut(nn(suppl.Addresses(0).Phone3)) & "','" &
-                                qOut(nn(suppl.Addresses(0).Fax)) & "','" &
-                                qOut(nn(suppl.Addresses(0).Email)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Street)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).City)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).State)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).PostCode)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Phone1)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Phone2)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Phone3)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Fax)) & "','" &
+                                qOut(notNull(suppl.Addresses(0).Email)) & "','" &
                                 IIf(suppl.BuyingDetails.UseSupplierTaxCode, "Y", "N") & "','" & suppl.UID.ToString() & "' ,1)"
 
         End If
@@ -669,15 +669,15 @@ Class MYOBGeneral
                                     "TaxcodeID = " & If(suppl.BuyingDetails.TaxCode IsNot Nothing, findTaxCodeId(suppl.BuyingDetails.TaxCode.UID.ToString()), 0) & "," &
                                     "ABN = '" & qOut(CStr(suppl.BuyingDetails.ABN)) & "'," &
                                     "AccountID = " & If(suppl.BuyingDetails.ExpenseAccount IsNot Nothing, findAccountId(suppl.BuyingDetails.ExpenseAccount.UID.ToString()), 0) & "," &
-                                    "Street= '" & qOut(nn(suppl.Addresses(0).Street)) & "'," &
-                                    "City = '" & qOut(nn(suppl.Addresses(0).City)) & "'," &
-                                    "State = '" & qOut(nn(suppl.Addresses(0).State)) & "'," &
-                                    "PostCode = '" & qOut(nn(suppl.Addresses(0).PostCode)) & "'," &
-                                    "Phone1 = '" & qOut(nn(suppl.Addresses(0).Phone1)) & "'," &
-                                    "Phone2 = '" & qOut(nn(suppl.Addresses(0).Phone2)) & "'," &
-                                    "Phone3 = '" & qOut(nn(suppl.Addresses(0).Phone3)) & "'," &
-                                    "Fax = '" & qOut(nn(suppl.Addresses(0).Fax)) & "'," &
-                                    "Email = '" & qOut(nn(suppl.Addresses(0).Email)) & "'," &
+                                    "Street= '" & qOut(notNull(suppl.Addresses(0).Street)) & "'," &
+                                    "City = '" & qOut(notNull(suppl.Addresses(0).City)) & "'," &
+                                    "State = '" & qOut(notNull(suppl.Addresses(0).State)) & "'," &
+                                    "PostCode = '" & qOut(notNull(suppl.Addresses(0).PostCode)) & "'," &
+                                    "Phone1 = '" & qOut(notNull(suppl.Addresses(0).Phone1)) & "'," &
+                                    "Phone2 = '" & qOut(notNull(suppl.Addresses(0).Phone2)) & "'," &
+                                    "Phone3 = '" & qOut(notNull(suppl.Addresses(0).Phone3)) & "'," &
+                                    "Fax = '" & qOut(notNull(suppl.Addresses(0).Fax)) & "'," &
+                                    "Email = '" & qOut(notNull(suppl.Addresses(0).Email)) & "'," &
                                      "UID = '" & suppl.UID.ToString() & "'," &
                                     "UseTaxCode = '" & IIf(suppl.BuyingDetails.UseSupplierTaxCode, "Y", "N") & "', " &
                                     "Updated = 1 " & "where UID = '" & suppl.UID.ToString() & "'"
@@ -1471,7 +1471,7 @@ Class MYOBGeneral
         Return rslt
     End Function
 
-    Private Function nn(str As String)
+    Private Function notNull(str As String)
         Return If(str IsNot Nothing, str, "")
     End Function
 
@@ -1501,7 +1501,7 @@ Class MYOBGeneral
     ''' </summary>
     Private Function cardCustName(ByVal card As te.Contact.Customer) As String
         If card.IsIndividual Then
-            Return qOut(nn(card.LastName) & ", " & nn(card.FirstName))
+            Return qOut(notNull(card.LastName) & ", " & notNull(card.FirstName))
         Else
             Return qOut(card.CompanyName)
         End If
@@ -1512,8 +1512,8 @@ Class MYOBGeneral
     ''' </summary>
     Private Function cardSupplName(ByVal card As te.Contact.Supplier)
         If card.IsIndividual Then
-            Return nn(card.LastName) & ", " &
-                   nn(card.FirstName)
+            Return notNull(card.LastName) & ", " &
+                   notNull(card.FirstName)
         Else
             Return card.CompanyName
         End If
