@@ -398,9 +398,9 @@ Public Class PNetMail
       Dim number As String = "" : If Not numberNode Is Nothing Then number = numberNode.InnerText
       Dim msg = "Unable to read message type: " & _type.ToString
       ' Both nodes must exist and the number must not be empty. For example, id M1, number Q9 and
-      ' type QREQ write M1_quoteQ9_QREQ.root.
+      ' type QREQ write M1_quoteQ9_QREQ.xml.
       If Not numberNode Is Nothing AndAlso Not requestNode Is Nothing AndAlso numberNode.InnerText <> "" Then
-        Dim p As String = IO.Path.Combine(_path, Common.ReplaceInvalidFileNameChars(_id, "_"c) & "_quote" & Common.ReplaceInvalidFileNameChars(number, "_"c) & "_" & _type.ToString & ".root")
+        Dim p As String = IO.Path.Combine(_path, Common.ReplaceInvalidFileNameChars(_id, "_"c) & "_quote" & Common.ReplaceInvalidFileNameChars(number, "_"c) & "_" & _type.ToString & ".xml")
         Using sw As New StreamWriter(p)
           sw.Write(requestNode.OuterXml)
         End Using
